@@ -955,7 +955,7 @@ Public Module Tools
             ''' Len(Nothing) is 0, Nothing with a Desired_Length above 0 gives a string made
             ''' only of pad characters.
             ''' </summary>
-            Default Public ReadOnly Property a(ByVal Incoming_Data As String _
+            Default Public ReadOnly Property Inflate(ByVal Incoming_Data As String _
                         , ByVal Desired_Length As Integer _
                         , Optional ByVal Pad_Left As Boolean = False _
                         , Optional ByVal Pad_Character As Char = " "c) As String
@@ -1045,7 +1045,7 @@ Public Module Tools
         ''' text is returned as is.
         ''' </summary>
         Public Class Truncate
-            Default Public ReadOnly Property b(ByVal Incoming_Data As String, ByVal Desired_Length As Integer) As String
+            Default Public ReadOnly Property Truncate(ByVal Incoming_Data As String, ByVal Desired_Length As Integer) As String
 
                 Get
 

@@ -1,4 +1,4 @@
-Class Skin_Configurations
+Public Class GSISkin
 
     ''' <summary>
     ''' These are value types held in public fields rather than properties, so a line such as

@@ -43,7 +43,7 @@ Public Class pcq_monitor
         If GD.Nav.db_User_File_Archive("users", True) = True Then
             Do
                 If GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Type <> "[DIR]" Then
-                    If GD.HAS_Embedded_Value.get_HAS_Embedded_Value(GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Directory, "c:", False) = True Then
+                    If GD.HAS_Embedded_Value(GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Directory, "c:", False) = True Then
                         Get_Total_Files += 1
                     End If
                 End If
@@ -73,7 +73,7 @@ Public Class pcq_monitor
         Do While idxFile <= intTotal_User_Files And boolFile_Is_Scanable = False
             GD.Nav.db_User_File_Archive("ipnext", True)
             If GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Type <> "[DIR]" Then
-                If GD.HAS_Embedded_Value.get_HAS_Embedded_Value(GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Directory, "c:", False) = True Then
+                If GD.HAS_Embedded_Value(GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Directory, "c:", False) = True Then
                     boolFile_Is_Scanable = True
                 End If
             End If

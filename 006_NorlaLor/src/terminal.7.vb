@@ -1,11 +1,6 @@
 Partial Public Class terminal
     Inherits System.Windows.Forms.Form
 
-    Structure sctVariables
-        Dim Active As Boolean
-        Dim Name As String
-        Dim Data As String
-    End Structure
 
 #Region "Modules"
 

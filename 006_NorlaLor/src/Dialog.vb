@@ -1,0 +1,4 @@
+Public Class Dialog
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,4 @@
+Public Class email
+    Inherits System.Windows.Forms.Form
+
+End Class
