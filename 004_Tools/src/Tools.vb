@@ -1255,7 +1255,7 @@ Public Module Tools
             Get
 
                 Try
-                    Return Image.FromFile(Complete_File_Path)
+                    Return Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(Complete_File_Path)))
                 Catch
                     ' Any failure, such as a missing file, an unsupported format or a bad
                     ' path, comes back as Nothing instead of an exception, so callers must

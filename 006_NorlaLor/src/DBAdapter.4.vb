@@ -447,8 +447,8 @@ Partial Public Module DBAdapter
 
         End Sub
         ''' <summary>
-        ''' Unlike the other files, queue rows are delimited rather than fixed-width. Four values
-        ''' are joined by "]|[" with none at the ends, as in A]|[B]|[C]|[D. Key 2 is used for both
+        ''' Unlike the other files, queue rows are delimited rather than fixed-width. Five values
+        ''' are joined by "]|[" with none at the ends, as in A]|[B]|[C]|[D]|[E. Key 2 is used for both
         ''' the header and the rows here.
         ''' </summary>
         Public Sub db_User_QUE()
@@ -478,6 +478,8 @@ Partial Public Module DBAdapter
                     strLINE += PadRight.Pad(User_QUE(idxUser_QUE).strOpt_Value1, 1)
                     strLINE += "]|["
                     strLINE += PadRight.Pad(User_QUE(idxUser_QUE).strOpt_Value2, 1)
+                    strLINE += "]|["
+                    strLINE += PadRight.Pad(User_QUE(idxUser_QUE).strOpt_Value3, 1)
 
                     sw.WriteLine(RFE.Encrypt(strLINE, 2))
                 End If

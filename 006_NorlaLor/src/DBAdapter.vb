@@ -256,6 +256,7 @@ Partial Public Module DBAdapter
             Dim aryFiles() As FileInfo = dir.GetFiles
             Dim x As Integer
             Dim blnFirst_Do As Boolean = True
+            CreateFolder(strDatabase_Backup_DIR)
 
             ' Step thru each item in the database folder.
             For x = 0 To aryFiles.Length - 1
@@ -296,7 +297,7 @@ Partial Public Module DBAdapter
     End Function
 
     Public Function Do_Backups_Exist() As Boolean
-        Return File.Exists(strDatabase_Backup_DIR & strUser_QUE_FileName)
+        Return File.Exists(strDatabase_Backup_DIR & strUser_QUE_FileName & ".bck")
     End Function
 
     Private Function cbln_to_int(ByVal blnValue As Boolean) As Short

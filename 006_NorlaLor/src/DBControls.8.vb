@@ -443,12 +443,13 @@ Partial Module DBControls
             Return True
 
         End Function
+    End Class
         ''' <summary>
         ''' Returns Nothing when three dotted parts parse, otherwise an error message. The four
         ''' parts come back through the ByRef arguments. A part only has to pass IsNumeric, and its
         ''' value is taken as it is.
         ''' </summary>
-        Private Function Parse_IP_Address(ByVal strIncoming_IP As String, _
+        Public Function Parse_IP_Address(ByVal strIncoming_IP As String, _
                                  Optional ByRef Return_Node1 As Integer = Nothing, _
                                  Optional ByRef Return_Node2 As Integer = Nothing, _
                                  Optional ByRef Return_Node3 As Integer = Nothing, _
@@ -521,6 +522,7 @@ Partial Module DBControls
             End If
 
         End Function
+    Partial Public Class Navigate
         ''' <summary>
         ''' Only "user_pc" is checked, and any other database name passes. The check uses whichever
         ''' records idxUser_PC and idxUser_Data point at, so both must be positioned first.

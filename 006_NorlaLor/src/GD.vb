@@ -586,6 +586,25 @@ Module GD
     'SKIN Object
     '-------------------------------------------------------------------------------
     Public Skins As New GSISkin
+    '// Backdrop a child window takes from Skins(): 1, the dithered one
+    Public Const Player_Skin As Integer = 1
+
+    ''' <summary>
+    ''' Style codes that Skins.Apply takes: read-only boxes get the locked style as invisible.
+    ''' </summary>
+    Public Enum Enum_Skins_Labels
+        normal = 0
+        invisible = 2
+    End Enum
+
+    Public Enum Enum_Skins_Textboxes
+        normal = 4
+        invisible = 6
+    End Enum
+
+    Public Enum Enum_Skins_Buttons
+        SquareNormal = 7
+    End Enum
 
     Public CFG As New Constant_Configurations()
 

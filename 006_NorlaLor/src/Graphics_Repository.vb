@@ -11,6 +11,19 @@ Friend Class Graphics_Repository
     Public Backdrop_PCQ(3) As Image
     Public Backdrop_PCQ_Monitor As Image
     Public Backdrop_Sylelix_Fenrilia_Logo As Image
+
+    ''' <summary>
+    ''' The same image as Backdrop_Sylelix_Fenrilia_Logo, under the name the loader and Jukebox use.
+    ''' </summary>
+    Public Property Backdrop_CyneBex_Logo As Image
+        Get
+            Return Backdrop_Sylelix_Fenrilia_Logo
+        End Get
+        Set(ByVal value As Image)
+            Backdrop_Sylelix_Fenrilia_Logo = value
+        End Set
+    End Property
+
     Public Backdrop_Splash_Screen As Image
     Public Backdrop_Credits As Image
     Public Backdrop_Downtown As Image

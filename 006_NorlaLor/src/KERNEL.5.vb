@@ -540,7 +540,7 @@ Partial Module Kernel
     End Function
     Public Function IS_Mission_Failed(ByVal idxMission As Short) As Boolean
         ' Titles must match exactly. Unlisted titles fall through and return False.
-        Select Case User_Missions(idxUser_Missions).strMission_Title
+        Select Case User_Missions(idxMission).strMission_Title
             Case "Assignment #1"
                 Return Mission_Status.blnMission_Practice1_Failed
             Case "Assignment #2"
@@ -583,7 +583,7 @@ Partial Module Kernel
 
         ' A completion flag that is already set returns True at once. Otherwise the mission is
         ' checked by Mission_Completion_Status.
-        Select Case User_Missions(idxUser_Missions).strMission_Title
+        Select Case User_Missions(idxMission).strMission_Title
             Case "Assignment #1"
                 If Mission_Status.blnMission_Practice1_Complete Then Return True
             Case "Assignment #2"

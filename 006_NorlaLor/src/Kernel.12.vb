@@ -158,9 +158,9 @@ Partial Module Kernel
     Private Sub Add_Virus_To_Global_Quarantine(ByVal strVirus_Name As String)
       Dim idxCurrent_File_Archive As Int16 = GD.idxUser_File_Archive
 
-      ' Nothing is appended when the "globalquarantine" record is absent. The archive cursor is
-      ' restored either way.
-      If GD.Search.db_User_File_Archive("globalquarantine", "users", False) = True Then : GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Data &= " " & strVirus_Name : End If
+      ' Nothing is appended when the global quarantine record (directory "quarantine", name
+      ' "global", on the player's PC) is absent. The archive cursor is restored either way.
+      If GD.Search.db_User_File_Archive("quarantineglobal", "users", False) = True Then : GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Data &= " " & strVirus_Name : End If
 
       GD.idxUser_File_Archive = idxCurrent_File_Archive
     End Sub

@@ -212,18 +212,18 @@ Partial Module Kernel
                             GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Data = "infected:" & GD.Inflate.Inflate(GD.User_Virus(GD.idxUser_Virus).strName & GD.User_Virus(GD.idxUser_Virus).intCodeSequence, 20) & GD.Inflate.Inflate(Infect_Code, 3) & GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Data
                         End If
                         If GD.User_Virus(GD.idxUser_Virus).strPurpose.ToLower = "ipcallback" Then
-                            GD.Add.db_User_File_Archive(strWANIP_Address, "callback", "ip", , , , , "Get Local Date", False, , True, False, True)
+                            GD.Add.db_User_File_Archive(strWANIP_Address, "callback", "ip", "", 0, 0, 0, "Get Local Date", False, , True, False, True)
                             If strWANIP_Address <> "" Then Generate_New_Email("IPCallback Notifier has infected the Box With Non-Static IP Address " & strWANIP_Address, "IPCallback Active", "Anonymous", 1)
                         ElseIf GD.User_Virus(GD.idxUser_Virus).strPurpose.ToLower = "iprenew" Then
-                            GD.Add.db_User_File_Archive(strWANIP_Address, "renew", "ip", , , , , "Get Local Date", False, 1, True, False, True)
+                            GD.Add.db_User_File_Archive(strWANIP_Address, "renew", "ip", "", 0, 0, 0, "Get Local Date", False, 1, True, False, True)
                             ' Any pending renewal for this IP is purged first, so only one event
                             ' 34 is queued per address.
                             QCheck.Perge(34, strWANIP_Address)
                             GD.Add.db_User_QUE(34, FutureTime(10, 0, 0), strWANIP_Address)
                         ElseIf GD.User_Virus(GD.idxUser_Virus).strPurpose.ToLower = "remote_hub" Then
-                            GD.Add.db_User_File_Archive(strWANIP_Address, "hub", "remote_", , , , , "Get Local Date", False, , True, False, True)
+                            GD.Add.db_User_File_Archive(strWANIP_Address, "hub", "remote_", "", 0, 0, 0, "Get Local Date", False, , True, False, True)
                         ElseIf GD.User_Virus(GD.idxUser_Virus).strPurpose.ToLower = "trace_alert" Then
-                            GD.Add.db_User_File_Archive(strWANIP_Address, "_alert", "trace", , , , , "Get Local Date", False, , True, False, True)
+                            GD.Add.db_User_File_Archive(strWANIP_Address, "_alert", "trace", "", 0, 0, 0, "Get Local Date", False, , True, False, True)
                         Else
                             ' The queue ID is the purpose plus the infect code. The delay is the
                             ' work time divided by 150, so 300 gives 2.

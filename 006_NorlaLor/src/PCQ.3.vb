@@ -26,7 +26,7 @@ Partial Public Class PCQ
                         "PCQ Active Scan has detected that the " +
                         User_Virus(idxUser_Virus).strName + " " +
                         User_Virus(idxUser_Virus).strClass + " is loose on your system.  " +
-                        "Run a virus scan immediately.", False, MsgIcon.Exclamation, False, True)
+                        "Run a virus scan immediately.", False, 1, False, True)
                     Exit Do
                 End If
             Loop Until Nav.db_User_Virus("next", True) = False
@@ -323,7 +323,7 @@ Partial Public Class PCQ
             If Generate_New_Email(CFG.MSGOrdered_Virus_Confirmation( _
             Virus_Name.Text, _
             Virus_Class.Text, _
-            Stat_Proccess_Date.Text), "Order Recieved", "orders@pcq.com", Icons.Mail_Inbox, False, "", "", 0, 0, 0, False, "") _
+            Stat_Proccess_Date.Text), "Order Recieved", "orders@pcq.com", 1, False, "", "", 0, 0, 0, False, "") _
             = True Then
 
                 ' A new record starts as "Building" with a use count of 0 and code sequence "1",
@@ -372,7 +372,7 @@ Partial Public Class PCQ
 
             Else
                 '#New Virus Order - ERROR
-                Call Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, MsgIcon.Exclamation, False, True)
+                Call Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, 1, False, True)
                 Exit Sub
             End If
 
@@ -381,7 +381,7 @@ Partial Public Class PCQ
             If Generate_New_Email(CFG.MSGOrdered_Virus_Confirmation( _
             Virus_Name.Text, _
             Virus_Class.Text, _
-            Stat_Proccess_Date.Text), "Order Recieved", "orders@pcq.com", Icons.Mail_Inbox, False, "", "", 0, 0, 0, False, "") _
+            Stat_Proccess_Date.Text), "Order Recieved", "orders@pcq.com", 1, False, "", "", 0, 0, 0, False, "") _
             = True Then
 
                 '#Push Old Data Into New
@@ -437,7 +437,7 @@ Partial Public Class PCQ
 
             Else
                 '#Upgrade Virus Order - ERROR
-                Call Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, MsgIcon.Exclamation, False, True)
+                Call Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, 1, False, True)
                 Exit Sub
             End If
 
@@ -485,9 +485,9 @@ Partial Public Class PCQ
 
         ' Only a Yes answer goes on; any other answer books nothing.
         If Message_Prompt("Would you like to recompile " + Virus_Name.Text + " for " _
-        + FormatCurrency(_intRecodeCost_), True, MsgIcon.Question, False, True) = System.Windows.Forms.DialogResult.Yes Then
+        + FormatCurrency(_intRecodeCost_), True, 1, False, True) = System.Windows.Forms.DialogResult.Yes Then
 
-            If Generate_New_Email(_strEmail_, "Recompile Order", "orders@pcq.com", Icons.Mail_Inbox, False, "", "", 0, 0, 0, False, "") _
+            If Generate_New_Email(_strEmail_, "Recompile Order", "orders@pcq.com", 1, False, "", "", 0, 0, 0, False, "") _
             = True Then
                 '#Deduct Virus Cost
                 Call Add.db_User_Finance("To", _
@@ -516,7 +516,7 @@ Partial Public Class PCQ
 
                 _strEmail_ = _strEmail_ + "Thanks, VP"
             Else
-                Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, MsgIcon.Exclamation, False, True)
+                Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, 1, False, True)
                 Exit Sub
             End If
         End If

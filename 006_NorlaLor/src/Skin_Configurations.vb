@@ -79,28 +79,37 @@ Public Class GSISkin
 
     '// Backdrops
     Public Backdrop_Desktop(1) As Image
-    Public Backdrop_NonDither As Image
+    Public imgBackdrop_NonDither As Image
     ''' <summary>
     ''' The upper bound 9 gives ten slots, numbered 0 to 9.
     ''' </summary>
-    Public Frameborders(9) As Image
-    Public Loading_Bar(1) As Image
+    Public imgFrameborders(9) As Image
+    Public imgLoading_Bar(1) As Image
     ''' <summary>
     ''' The upper bound 2 gives three slots, numbered 0 to 2.
     ''' </summary>
-    Public btnClose(2) As Image
-    Public btnMinimize(2) As Image
-    Public btnSidebar(2) As Image
+    Public imgbtnClose(2) As Image
+    Public imgbtnMinimize(2) As Image
+    Public imgbtnSidebar(2) As Image
     '// Main-Icons
-    Public Icon_Explorer(1) As Image
-    Public Icon_Terminal(1) As Image
-    Public Icon_Email(1) As Image
-    Public Icon_Jukebox(1) As Image
-    Public Icon_Notes(1) As Image
-    Public Icon_Finance(1) As Image
-    Public Icon_PCQ(1) As Image
-    Public Icon_Logoff(1) As Image
-    Public Icon_Shutdown(1) As Image
+    Public imgIcon_Explorer(1) As Image
+    Public imgIcon_Terminal(1) As Image
+    Public imgIcon_Email(1) As Image
+    Public imgIcon_Jukebox(1) As Image
+    Public imgIcon_Notes(1) As Image
+    Public imgIcon_Finance(1) As Image
+    Public imgIcon_PCQ(1) As Image
+    Public imgIcon_Logoff(1) As Image
+    Public imgIcon_Shutdown(1) As Image
+
+    ''' <summary>
+    ''' Skins(0) is the desktop backdrop, Skins(1) the dithered backdrop of the child windows.
+    ''' </summary>
+    Default Public ReadOnly Property Skins(ByVal idxBackdrop As Integer) As Image
+        Get
+            Return Backdrop_Desktop(idxBackdrop)
+        End Get
+    End Property
 
     ''' <summary>
     ''' This sets colours only. Each call writes the same fixed values, so calling it twice changes
@@ -152,6 +161,75 @@ Public Class GSISkin
         PCQ.Query_Highlight_Red = Color.FromArgb(0, 255, 0)
         PCQ.Query_Highlight_Green = Color.FromArgb(255, 51, 0)
 
+    End Sub
+
+    ''' <summary>
+    ''' Sets the colours and loads the images a .shx file names: one image file a line, relative to
+    ''' the .shx file, in the order the image members are declared above (Backdrop_Desktop 0 and 1,
+    ''' imgBackdrop_NonDither, imgFrameborders 0 to 9, ... imgIcon_Shutdown 0 and 1). Returns False
+    ''' when the file or an image can't be read; it runs during GD's start-up, so it throws nothing.
+    ''' </summary>
+    Public Function Load_Skin(ByVal strSkin_SHX As String) As Boolean
+        Dim imgNonDither(0) As Image
+        Dim idxLine As Integer = 0
+        Call Load_Skin()
+        Try
+            Dim strImages() As String = IO.File.ReadAllLines(strSkin_SHX)
+            For Each imgSlots() As Image In New Image()() {Backdrop_Desktop, imgNonDither, imgFrameborders, imgLoading_Bar, _
+                                                            imgbtnClose, imgbtnMinimize, imgbtnSidebar, imgIcon_Explorer, _
+                                                            imgIcon_Terminal, imgIcon_Email, imgIcon_Jukebox, imgIcon_Notes, _
+                                                            imgIcon_Finance, imgIcon_PCQ, imgIcon_Logoff, imgIcon_Shutdown}
+                For idxSlot As Integer = 0 To imgSlots.Length - 1
+                    '// Read through a stream: Mono maps the path's backslashes for file access only
+                    imgSlots(idxSlot) = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes( _
+                        IO.Path.Combine(IO.Path.GetDirectoryName(strSkin_SHX), strImages(idxLine)))))
+                    idxLine += 1
+                Next
+            Next
+            imgBackdrop_NonDither = imgNonDither(0)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Colours one control. Lists and panels need no style; the others take the caller's code:
+    ''' labels 0 normal, 1 highlight, 2 transparent, 3 transparent with highlight text; text boxes
+    ''' 4 normal, 6 locked; buttons 7 child-window button (see GD.Enum_Skins_*).
+    ''' </summary>
+    Public Sub Apply(ByVal ctlControl As Control, Optional ByVal intStyle As Integer = 0)
+        If TypeOf ctlControl Is ListControl Then
+            ctlControl.BackColor = List_Boxes.Back
+            ctlControl.ForeColor = List_Boxes.Fore
+        ElseIf TypeOf ctlControl Is Panel Then
+            ctlControl.BackColor = Forms.Backcolor
+            ctlControl.ForeColor = Forms.Forecolor
+        Else
+            Select Case intStyle
+                Case 0
+                    ctlControl.BackColor = Labels.Back
+                    ctlControl.ForeColor = Labels.Fore
+                Case 1
+                    ctlControl.BackColor = Labels.Back_Highlight
+                    ctlControl.ForeColor = Labels.Fore_Highlight
+                Case 2
+                    ctlControl.BackColor = Labels.Back_Transparent
+                    ctlControl.ForeColor = Labels.Fore
+                Case 3
+                    ctlControl.BackColor = Labels.Back_Transparent
+                    ctlControl.ForeColor = Labels.Fore_Highlight
+                Case 4
+                    ctlControl.BackColor = Text.Back
+                    ctlControl.ForeColor = Text.Fore
+                Case 6
+                    ctlControl.BackColor = Text.Back_Locked
+                    ctlControl.ForeColor = Text.Fore_Locked
+                Case 7
+                    ctlControl.BackColor = Child_Buttons.Back
+                    ctlControl.ForeColor = Child_Buttons.Fore
+            End Select
+        End If
     End Sub
 
 End Class

@@ -420,6 +420,31 @@ Public Class assistant
         Return id
     End Function
 
+    ''' <summary>
+    ''' Splits the question into strSearch_Words, leaving the last slot empty to end the list. A
+    ''' word that names a help record's type also sets strSearch_Type. False when the question holds
+    ''' no word or is still the prompt text.
+    ''' </summary>
+    Private Function Parse_Words() As Boolean
+        Dim idxWords As Short
+
+        If results.Text = "Type your question here." Then Return False
+
+        For Each strWord As String In results.Text.Split(New Char() {" "c, "?"c, "."c, ","c, "!"c}, StringSplitOptions.RemoveEmptyEntries)
+            If idxWords = strSearch_Words.GetUpperBound(0) Then Exit For
+            strSearch_Words(idxWords) = strWord
+            idxWords += 1
+
+            If Nav.db_Data_Help("first") Then
+                Do
+                    If Data_Help(idxData_Help).strType.ToLower = strWord.ToLower Then strSearch_Type = strWord
+                Loop While Nav.db_Data_Help("next")
+            End If
+        Next
+
+        Return idxWords > 0
+    End Function
+
 #End Region
 
 #Region "Tutorial Functions"
@@ -779,6 +804,56 @@ Public Class assistant
         Add_Flight_Path("ENABLE WINDOW CONTROLS", 0, 484, False)
         Add_Flight_Path("END TUTOR", 0, 484, False)
     End Sub
+
+    ''' <summary>
+    ''' Carries out a tour step that names a command and answers True; plain text answers False.
+    ''' Windows open and close the way the desktop opens and closes them. *TYPE_COMMAND+ puts the
+    ''' text after the plus in the terminal's command bar and *COMMAND+ runs it there.
+    ''' </summary>
+    Private Function Tutor_Event_IS_Command(ByVal strEvent As String) As Boolean
+        If Mid(strEvent, 1, 14) = "*TYPE_COMMAND+" Then
+            Type_Terminal_Command(Mid(strEvent, 15))
+            Return True
+        ElseIf Mid(strEvent, 1, 9) = "*COMMAND+" Then
+            Execute_Terminal_Command(Mid(strEvent, 10))
+            Return True
+        End If
+
+        Select Case strEvent
+            Case "LAUNCH EXPLORER" : Launch_File_System()
+            Case "CLOSE EXPLORER" : Close_File_System()
+            Case "LAUNCH TERMINAL" : Launch_Terminal("")
+            Case "CLOSE TERMINAL" : Close_Terminal()
+            Case "LAUNCH E-MAIL" : Launch_Email()
+            Case "CLOSE E-MAIL" : Close_Email()
+            Case "LAUNCH PCQ" : Launch_PCQ(-1)
+            Case "CLOSE PCQ" : Close_PCQ()
+            Case "LAUNCH FINANCE" : Launch_Finance()
+            Case "CLOSE FINANCE" : Close_Finance()
+            Case "LAUNCH JUKEBOX" : Launch_Jukebox(True)
+            Case "CLOSE JUKEBOX" : Close_JukeBox() : Switch_Taskbar(True, False)
+            Case "LAUNCH NOTES" : Launch_Notes("")
+            Case "CLOSE NOTES" : Close_Notes()
+            Case "DISABLE WINDOW CONTROLS"
+                ' The locks stand in for the pause Start_Tutorial sets, so game time runs again
+                ' for the terminal's queued replies; Notes pauses it on launch as well.
+                Lock_Desktop(True)
+                GSI_Desktop_Icons(False)
+                PauseGame(False)
+            Case "ENABLE WINDOW CONTROLS"
+                Lock_Desktop(False)
+                GSI_Desktop_Icons(True)
+            Case "CONNECT TO LAN" : blnConnected_To_Lan = True
+            Case "END TUTOR"
+                Positioning.Enabled = False
+                form_mode = "standard"
+                Close_Assistant()
+            Case Else
+                Return False
+        End Select
+
+        Return True
+    End Function
 
     Private Sub Flight_Control()
         Dim idx As Short

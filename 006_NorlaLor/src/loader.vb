@@ -299,6 +299,10 @@ Partial Public Class loader
         If Len(Part4.Text) = Part4.MaxLength Then btnValidate.Focus()
     End Sub
 
+    Private Sub txtSerial_Pasted_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Format_Serial(txtSerial_Pasted.Text.Replace("-", ""), Part1.Text, Part2.Text, Part3.Text, Part4.Text)
+    End Sub
+
 #End Region
 
 
@@ -655,7 +659,7 @@ Partial Public Class loader
     Private Function Load_Image(ByVal strDirectory As String, ByVal strFileName As String, Optional ByVal intStep As Int32 = 1) As System.Drawing.Image
 
         Try
-            Return Image.FromFile(strDirectory & strFileName)
+            Return Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(strDirectory & strFileName)))
         Catch
             If intLoading_Errors < 10 Then
                 strImage_Loading_Error_Message &= "0" & intLoading_Errors & " : " & vbTab & strDirectory & strFileName & vbNewLine
