@@ -58,7 +58,7 @@ Public Class Dialog
         If Nav.db_Data_File_Presets("first") = True Then
             Do
                 With Data_File_Presets(idxData_File_Presets)
-                    If .strProgram_Relations.ToLower = strProgram_Relations.ToLower Then
+                    If LCase(.strProgram_Relations) = LCase(strProgram_Relations) Then
                         If Mid(.strFile_Directory, 1, Len("(programs)")) = "(programs)" Then
                             strFile_Directory = Retrieve_OS_Programs_DIR("macross") & Mid(.strFile_Directory, Len("(programs)") + 2, 50)
                         ElseIf Mid(.strFile_Directory, 1, Len("(system)")) = "(system)" Then
@@ -180,7 +180,7 @@ Public Class Dialog
             pnlDialog.BackColor = Color.Transparent
             BackgroundImage = Skins.imgBackdrop_NonDither
         End If
-        Skins.Apply(lblMessage, 0)
+        Skins.Apply(lblMessage, 3)
         Skins.Apply(btnOK, 7)
         Skins.Apply(btnYes, 7)
         Skins.Apply(btnNo, 7)

@@ -151,6 +151,7 @@ Friend Class Missions_Configurations
         Levels(17).Type1 = 10
         Levels(17).Market_Loss = 20
         Levels(18).Name = "TAKE SERVER OFFLINE OR DESTORY"
+        Levels(18).Type1 = 10
         Levels(18).Type2 = 9
         Levels(18).Market_Loss = 22
         Levels(19).Name = "DESTROY SERVER"

@@ -421,16 +421,18 @@ Public Class assistant
     End Function
 
     ''' <summary>
-    ''' Splits the question into strSearch_Words, leaving the last slot empty to end the list. A
-    ''' word that names a help record's type also sets strSearch_Type. False when the question holds
-    ''' no word or is still the prompt text.
+    ''' Splits the question at its spaces into strSearch_Words, each word without the ? . , ! at its
+    ''' ends, leaving the last slot empty to end the list. A word that names a help record's type
+    ''' also sets strSearch_Type. False when the question holds no word or is still the prompt text.
     ''' </summary>
     Private Function Parse_Words() As Boolean
         Dim idxWords As Short
 
         If results.Text = "Type your question here." Then Return False
 
-        For Each strWord As String In results.Text.Split(New Char() {" "c, "?"c, "."c, ","c, "!"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Each strWord As String In results.Text.Split(" "c)
+            strWord = strWord.Trim("?"c, "."c, ","c, "!"c)
+            If strWord = "" Then Continue For
             If idxWords = strSearch_Words.GetUpperBound(0) Then Exit For
             strSearch_Words(idxWords) = strWord
             idxWords += 1

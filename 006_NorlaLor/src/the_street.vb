@@ -239,6 +239,22 @@ Public Class the_street
     End Sub
 
     ''' <summary>
+    ''' Wired in New. Takes the mission shown (Download_Mission_Briefing left idxUser_Missions on it)
+    ''' when the player's loyalty with its funder reaches the trust the mission requires.
+    ''' </summary>
+    Private Sub btnAccept_Mission_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lstAgent_Missions.SelectedIndex < 0 Then Exit Sub
+        If Search.db_User_Companies(User_Missions(idxUser_Missions).strFunded_By, False, True, True) AndAlso _
+            User_Companies(idxUser_Companies).intUser_Relationship >= User_Missions(idxUser_Missions).intMin_Funder_Trust Then
+            Take_Mission(idxUser_Missions)
+            lblHint.Text = User_Missions(idxUser_Missions).strMission_Title & " accepted.  Your briefing is on its way."
+            Download_Agents_Missions()
+        Else
+            lblHint.Text = User_Missions(idxUser_Missions).strFunded_By & " does not trust you enough for this mission."
+        End If
+    End Sub
+
+    ''' <summary>
     ''' A purchase runs only after a tile has been clicked. That click set strSelected_Item and also
     ''' moved idxData_Hardware or idxData_Computers through the details lookup. Verification1 checks
     ''' attributes and cash. Verification2 checks ownership and bag room, replaces old boxes and
@@ -832,6 +848,28 @@ Public Class the_street
         Download_Mission_Agents()
         ' Align_Default comes last so the rebuilt street opens on the location tiles.
         Align_Default()
+    End Sub
+
+    ''' <summary>
+    ''' Lists one agent for each company with missions on offer (neither game missions nor taken),
+    ''' the agent of its first such mission. Row i of lstMissions, Mission_Agents and
+    ''' Mission_Companies are the same agent and company.
+    ''' </summary>
+    Sub Download_Mission_Agents()
+        lstMissions.Items.Clear()
+        idxMission_Agents = 0
+        If Nav.db_User_Missions("first", True) Then
+            Do
+                With User_Missions(idxUser_Missions)
+                    If .blnGame_Mission = False And .blnTaken_Mission = False And Array.IndexOf(Mission_Companies, .strFunded_By, 0, idxMission_Agents) < 0 Then
+                        Mission_Agents(idxMission_Agents) = .strAgent_Contact
+                        Mission_Companies(idxMission_Agents) = .strFunded_By
+                        lstMissions.Items.Add(.strAgent_Contact)
+                        idxMission_Agents += 1
+                    End If
+                End With
+            Loop While Nav.db_User_Missions("next", True)
+        End If
     End Sub
 
     ''' <summary>
