@@ -11,7 +11,9 @@ runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tool
 test_home=$(mktemp -d)
 passed=0; failed=0
 for dll in tests/*/bin/Debug/*.Tests.dll; do
-  out=$(HOME="$test_home" mono "$runner" "$dll" -parallel none -noshadow 2>&1)
+  # The runner sits beside the tests, so that the game finds its data beside the entry program.
+  cp -n "$(dirname "$runner")"/* "$(dirname "$dll")"/
+  out=$(cd "$(dirname "$dll")" && HOME="$test_home" mono ./xunit.console.exe "$(basename "$dll")" -parallel none -noshadow 2>&1)
   echo "$out"
   summary=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   if [ -z "$summary" ]; then failed=$((failed + 1)); continue; fi

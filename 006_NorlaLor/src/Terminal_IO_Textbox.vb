@@ -144,6 +144,11 @@ Partial Public Class Terminal_IO_Textbox
         ' Focus_Target sits at (-40, -40), outside the visible area; moving focus there on each
         ' click keeps focus off the read-only output box.
         Focus_Target.Focus()
+        ' The output box covers the whole control, so its clicks are passed on as the control's own.
+        OnMouseDown(e)
+    End Sub
+    Private Sub txtOutput_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtOutput.MouseDoubleClick
+        OnMouseDoubleClick(e)
     End Sub
     Private Sub txtOutput_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtOutput.MouseUp
         Focus_Target.Focus()
@@ -396,6 +401,22 @@ SkipLine:
 #End Region
 
 #Region "Textbox Special Appending"
+
+    ''' <summary>
+    ''' With blnFormat the line goes through Create_Line; without it the line is kept whole as a
+    ''' Dont_Format line. Either way the box is redrawn at its end.
+    ''' </summary>
+    Public Sub Append(ByVal strLine As String, ByVal blnFormat As Boolean)
+        If blnFormat Then
+            Create_Line(strLine)
+        ElseIf Max < Lines.GetLength(0) - 1 Then
+            Lines(Max).Contents = strLine
+            Lines(Max).Dont_Format = True
+            Max += 1
+            Adjust_Slider_Size()
+        End If
+        Scroll_To_End()
+    End Sub
 
     Private Sub Create_Line(ByVal strLine As String)
         Dim EmbeddedValue As New Tools.Tools.Embedded_Value

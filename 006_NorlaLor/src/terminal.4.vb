@@ -266,7 +266,7 @@ Partial Public Class terminal
                 ' drive.
                 If Mid(strDestination_File_Path, 1, Len("l:")) = "l:" Then 'This is a local file copy...
 
-                    strDestination_File_Path = "c:" & Mid(strDestination_File_Path, 7, 100)
+                    strDestination_File_Path = "c:" & Mid(strDestination_File_Path, Len("l:") + 1, 100)
 
                     If File_Exists(strSource_File, strCurrent_Host_WAN_IP) = True Then
 

@@ -13,7 +13,7 @@ Partial Public Class terminal
 #End Region
 #Region " Command Prompt "
 
-    Private strLast_Command() As String
+    Private strLast_Command(19) As String
 
     Private strOpened_File_Path As String
     Private strOpened_File_IP As String
@@ -124,7 +124,7 @@ Partial Public Class terminal
 
         CMDPrompt("Invalid File Path", "ERROR", False, True, True)
     End Sub
-    Private Sub CMD_Close_Doc(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CMD_Close_Doc(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Terminal_IO.Visible = True
         pnlEditor.Visible = False
         If Search.db_User_File_Archive(strOpened_File_Path, strOpened_File_IP, False) = True Then
@@ -548,7 +548,7 @@ Partial Public Class terminal
         Public Name As String
         Public Data As String
     End Structure
-    Private Variables() As sctVariables
+    Private Variables(19) As sctVariables
     Private n_vars As Short
     ''' <summary>
     ''' Compares the name exactly while Set_Var stores names lowercase, so callers must pass a

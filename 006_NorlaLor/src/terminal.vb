@@ -156,7 +156,7 @@ Partial Public Class terminal
         End If
     End Function
 
-    Private Sub Cancel_Close(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub Cancel_Close(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Close_Terminal()
         ' The form is never actually closed. Close_Terminal does the shutdown work, and the same
         ' window instance is reused by Reload_Window.
@@ -166,7 +166,7 @@ Partial Public Class terminal
 #End Region
 
 #Region "Execution Subs"
-    Private Sub btnEnter_Click(sender As Object, e As EventArgs)
+    Private Sub btnEnter_Click(sender As Object, e As EventArgs) Handles btnEnter.Click
         ' While the window assistant is active, the command box is read-only and Enter does
         ' nothing.
         If blnWindow_Assistant_ACTIVE Then Exit Sub
@@ -177,29 +177,29 @@ Partial Public Class terminal
     ''' Only pre-fills the route command, since it still needs a WAN IP. Clearing routes needs no
     ''' argument and runs at once.
     ''' </summary>
-    Private Sub btnAdd_Route_Click(sender As Object, e As EventArgs)
+    Private Sub btnAdd_Route_Click(sender As Object, e As EventArgs) Handles btnAdd_Route.Click
         txtCommand.Text = "route:"
     End Sub
 
-    Private Sub btnClear_Routes_Click(sender As Object, e As EventArgs)
+    Private Sub btnClear_Routes_Click(sender As Object, e As EventArgs) Handles btnClear_Routes.Click
         txtCommand.Text = "clearroutes:"
         Execute_Command()
     End Sub
 
 #End Region
 #Region "Templated Buttons"
-    Private Sub btnRefresh_Routes_Click(sender As Object, e As EventArgs)
+    Private Sub btnRefresh_Routes_Click(sender As Object, e As EventArgs) Handles btnRefresh_Routes.Click
         Download_Routing_Table()
     End Sub
 
-    Private Sub btnRefresh_PCQ_Click(sender As Object, e As EventArgs)
+    Private Sub btnRefresh_PCQ_Click(sender As Object, e As EventArgs) Handles btnRefresh_PCQ.Click
         Download_PCQ()
     End Sub
 
     ''' <summary>
     ''' Double-clicking only fills in the launch command. The player still has to press Enter.
     ''' </summary>
-    Private Sub PCQ_List_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub PCQ_List_DoubleClick(sender As Object, e As EventArgs) Handles PCQ_List.DoubleClick
         ' The first 18 characters of a queue entry hold the program name column. The rest of the
         ' line is dropped.
         If PCQ_List.SelectedIndex >= 0 Then txtCommand.Text = "launch:" & Mid(PCQ_List.SelectedItem, 1, 18).Trim()
@@ -208,7 +208,7 @@ Partial Public Class terminal
 
 #Region "Visual Display Update TXT Scanning Subs"
 
-    Private Sub txtCommand_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtCommand_TextChanged(sender As Object, e As EventArgs) Handles txtCommand.TextChanged
         Dim strSyntax As String = ""
 
         If Not txtCommand.Text = "" Then
@@ -247,6 +247,8 @@ Partial Public Class terminal
                     strSyntax = "CMD DELETE:[Filepath]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "rename:", False) Then
                     strSyntax = "CMD RENAME:[Source] [Destination]"
+                ElseIf HAS_Embedded_Value(txtCommand.Text, "copy:", False) Then
+                    strSyntax = "CMD COPY:[Source] to [Destination]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "launch:", False) Then
                     strSyntax = "CMD LAUNCH:[Virus Name]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "route:", False) Then
@@ -296,7 +298,7 @@ Partial Public Class terminal
 #End Region
 
 #Region "Visual Resize Handlers"
-    Private Sub Terminal_IO_MouseDoubleClick(sender As Object, e As MouseEventArgs)
+    Private Sub Terminal_IO_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles Terminal_IO.MouseDoubleClick
         ' A width of 768 is taken as the expanded state, so double-clicking toggles between the
         ' two sizes.
         If Terminal_IO.Width = 768 Then
@@ -306,7 +308,7 @@ Partial Public Class terminal
         End If
     End Sub
 
-    Private Sub Terminal_IO_SizeChanged(sender As Object, e As System.EventArgs)
+    Private Sub Terminal_IO_SizeChanged(sender As Object, e As System.EventArgs) Handles Terminal_IO.SizeChanged
         ' The terminal panel and the input box follow the output area's width so the input line
         ' stays aligned under it.
         pnlTerminal.Width = Terminal_IO.Width
@@ -314,11 +316,11 @@ Partial Public Class terminal
         Update_Guide()
     End Sub
 
-    Private Sub lblsyntax_guide_VisibleChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub lblsyntax_guide_VisibleChanged(sender As System.Object, e As System.EventArgs) Handles lblsyntax_guide.VisibleChanged
         Update_Guide()
     End Sub
 
-    Private Sub Terminal_IO_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub Terminal_IO_MouseDown(sender As Object, e As MouseEventArgs) Handles Terminal_IO.MouseDown
         txtCommand.Focus()
         txtCommand.Width = Terminal_IO.Width
         Update_Guide()
@@ -434,6 +436,8 @@ Partial Public Class terminal
             Case "rename"
                 CMD_IS_Truncated_Navigation()
                 CMD_Rename_File()
+            Case "copy"
+                CMD_Copy_File()
             Case "login"
                 CMD_LAN_Login()
             Case "refresh"
