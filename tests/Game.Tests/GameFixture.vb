@@ -6,23 +6,25 @@ Imports Xunit
 ''' <summary>
 ''' Starts the game behind its start-up checks: it prepares what loader.Load_Game prepares after
 ''' its integrity check (the images, the playlist, the data files through the game's own readers)
-''' and goes on from Form_Operator.Splash_First_Launch. Everything runs on one UI thread; a modal
-''' prompt is answered by clicking its button, with the answers a test queues (Yes or OK otherwise).
+''' and goes on from Form_Operator.Splash_First_Launch. Everything runs on one UI thread. A modal
+''' window is handled as a test queued with When_Shown; a prompt left over is answered with the
+''' answers a test queues (Yes, or OK, otherwise).
 ''' </summary>
 Public Class GameFixture
     Implements IDisposable
 
     Private Invoker As Form
     Private ReadOnly Answers As New Queue(Of DialogResult)
+    Private ReadOnly Handlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Public ReadOnly Prompts As New List(Of String)
 
     Public Sub New()
         Dim Ready As New ManualResetEvent(False)
         Dim UI_Thread As New Thread(Sub()
                                         Invoker = New Form With {.ShowInTaskbar = False}
-                                        Invoker.CreateControl()
+                                        Dim hWnd As IntPtr = Invoker.Handle
                                         Dim Answerer As New Windows.Forms.Timer With {.Interval = 40, .Enabled = True}
-                                        AddHandler Answerer.Tick, AddressOf Answer_Prompt
+                                        AddHandler Answerer.Tick, AddressOf Answer_Modal_Window
                                         Ready.Set()
                                         Application.Run()
                                     End Sub)
@@ -60,20 +62,53 @@ Public Class GameFixture
         Answers.Enqueue(Result)
     End Sub
 
+    ''' <summary>Queues what the player does when a modal window of type T shows.</summary>
+    Public Sub When_Shown(Of T As Form)(ByVal Handler As Action(Of T))
+        Handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) Handler(DirectCast(f, T))))
+    End Sub
+
     Public Function Open_Form(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
     End Function
 
-    Private Sub Answer_Prompt(ByVal sender As Object, ByVal e As EventArgs)
-        Dim frmDialog As Dialog = Application.OpenForms.OfType(Of Dialog)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-        If frmDialog Is Nothing Then Return
-        Prompts.Add(frmDialog.lblMessage.Text)
-        Dim Result As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
-        If frmDialog.btnYes.Visible Then
-            If Result = DialogResult.No Then frmDialog.btnNo.PerformClick() Else frmDialog.btnYes.PerformClick()
-        Else
-            frmDialog.btnOK.PerformClick()
-        End If
+    ''' <summary>
+    ''' Ticks while a modal window runs its loop. What the player does is posted, so that the tick
+    ''' ends first and the next modal window gets its own tick.
+    ''' </summary>
+    Private Sub Answer_Modal_Window(ByVal sender As Object, ByVal e As EventArgs)
+        If blnAnswer_Pending Then Return
+        For Each Modal_Form As Form In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Visible AndAlso f.Modal).ToList()
+            Dim idxHandler As Integer = Handlers.FindIndex(Function(h) h.Key Is Modal_Form.GetType())
+            If idxHandler >= 0 Then
+                Dim Handler As Action(Of Form) = Handlers(idxHandler).Value
+                Handlers.RemoveAt(idxHandler)
+                Post(Sub() Handler(Modal_Form))
+                Return
+            End If
+            Dim frmDialog As Dialog = TryCast(Modal_Form, Dialog)
+            If frmDialog IsNot Nothing AndAlso frmDialog.DialogResult = DialogResult.None Then
+                Prompts.Add(frmDialog.lblMessage.Text)
+                Dim Result As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
+                If Not frmDialog.btnYes.Visible Then
+                    Post(AddressOf frmDialog.btnOK.PerformClick)
+                ElseIf Result = DialogResult.No Then
+                    Post(AddressOf frmDialog.btnNo.PerformClick)
+                Else
+                    Post(AddressOf frmDialog.btnYes.PerformClick)
+                End If
+                Return
+            End If
+        Next
+    End Sub
+
+    Private blnAnswer_Pending As Boolean
+
+    Private Sub Post(ByVal Action As MethodInvoker)
+        blnAnswer_Pending = True
+        Invoker.BeginInvoke(New MethodInvoker(Sub()
+                                                  blnAnswer_Pending = False
+                                                  Action()
+                                              End Sub))
     End Sub
 
     ''' <summary>What Load_Game (loader.vb) prepares after Check_CRC, then Splash_First_Launch.</summary>
@@ -98,7 +133,26 @@ Public Class GameFixture
             Write_Blank_DB.db_User_PC()
         End If
         If Not Read_DB.db_User_Data() OrElse Not Read_DB.db_User_PC() Then Throw New InvalidOperationException("The user data failed to load")
+        ' With no profile yet the splash opens character creation, and the player has to create one.
+        When_Shown(Of NewUser)(AddressOf Create_Player)
         Splash_First_Launch()
+        Handlers.Clear()
+    End Sub
+
+    Public Const Player_Name As String = "Tester", Player_Password As String = "secret"
+
+    ''' <summary>Creates the freelance character Tester, as a player fills in character creation.</summary>
+    Public Sub Create_Player(ByVal frmNewUser As NewUser)
+        frmNewUser.txtUserName.Text = Player_Name
+        frmNewUser.txtPassword.Text = Player_Password
+        frmNewUser.chkFreelance.Checked = True
+        frmNewUser.cmbStart_City.SelectedIndex = 0
+        For intPoint As Integer = 1 To 2
+            frmNewUser.S_Increasor.PerformClick()
+            frmNewUser.I_Increasor.PerformClick()
+            frmNewUser.D_Increasor.PerformClick()
+        Next
+        frmNewUser.btnCreate.PerformClick()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
