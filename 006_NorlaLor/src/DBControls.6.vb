@@ -168,7 +168,7 @@ Partial Module DBControls
                     Return False
                 End If
             End If
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intUser_Companies_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intUser_Companies_Actual_Records Then
                 idxUser_Companies = CInt(Mode)
                 Do Until found Or idxUser_Companies = intUser_Companies_Actual_Records
                     If User_Companies(idxUser_Companies).blnActive_Record And Confirm_User_Owns_Record("User_Companies", Owner_Dependant) Then
@@ -256,7 +256,7 @@ Partial Module DBControls
                     Return False
                 End If
             End If
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intUser_QUE_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intUser_QUE_Actual_Records Then
                 idxUser_QUE = CInt(Mode)
                 Do Until found Or idxUser_QUE = intUser_QUE_Actual_Records
                     If User_QUE(idxUser_QUE).blnActive_Record And Confirm_User_Owns_Record("User_QUE", Owner_Dependant) Then
@@ -352,7 +352,7 @@ Partial Module DBControls
                 If Not Search.db_User_File_Archive("!Archivestart", Mode, False) Then Return False 'if not, search for one. not owner_dependant so we can get the first 'unowned' record
                 idxUser_File_Archive += 1 'increment + 1 to counteract second negative value
                 NAV_Archive_IP = Mode 'set up so we can effectively check for all IP Addresses
-            ElseIf IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intUser_File_Archive_Actual_Records Then
+            ElseIf IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intUser_File_Archive_Actual_Records Then
                 idxUser_File_Archive = CInt(Mode)
                 Do Until found Or idxUser_File_Archive = intUser_File_Archive_Actual_Records
                     If User_File_Archive(idxUser_File_Archive).blnActive_Record And Confirm_User_Owns_Record("User_File_Archive", Owner_Dependant) Then
@@ -535,7 +535,7 @@ Partial Module DBControls
                     Exit Function
                 End If
             End If
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intUser_Missions_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intUser_Missions_Actual_Records Then
                 idxUser_Missions = CInt(Mode)
                 Do Until found Or idxUser_Missions = intUser_Missions_Actual_Records
                     If User_Missions(idxUser_Missions).blnActive_Record And Confirm_User_Owns_Record("User_Missions", Owner_Dependant) Then
@@ -628,7 +628,7 @@ Partial Module DBControls
                     Exit Function
                 End If
             End If
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intUser_News_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intUser_News_Actual_Records Then
                 idxUser_News = CInt(Mode)
                 Do Until found Or idxUser_News = intUser_News_Actual_Records
                     If User_News(idxUser_News).blnActive_Record And Confirm_User_Owns_Record("User_News", Owner_Dependant) Then

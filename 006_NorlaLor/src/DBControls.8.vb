@@ -314,7 +314,7 @@ Partial Module DBControls
             End If
 
             'NAVIGATES TO THE INDEX LOCATION SPECIFIED.
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intData_Virus_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intData_Virus_Actual_Records Then
                 ' Jumps to the given index, then moves forward to the first active record at or
                 ' after it. Example: Mode "3" with slot 3 inactive and slot 4 active ends on 4. A
                 ' number outside 0 to Actual_Records - 1 skips this block, and the call returns
@@ -421,7 +421,7 @@ Partial Module DBControls
             End If
 
             'NAVIGATES TO THE INDEX LOCATION SPECIFIED.
-            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 And CInt(Mode) < intData_Help_Actual_Records Then
+            If IsNumeric(Mode) AndAlso CInt(Mode) >= 0 AndAlso CInt(Mode) < intData_Help_Actual_Records Then
                 ' Same as the Data_Virus jump. An out-of-range number returns True without moving.
                 idxData_Help = CInt(Mode)
                 While Not (blnIndex_Found Or idxData_Help = intData_Help_Actual_Records)

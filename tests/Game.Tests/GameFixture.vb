@@ -35,16 +35,25 @@ Public Class GameFixture
         Run(AddressOf Start_Game)
     End Sub
 
-    ''' <summary>Runs Action on the game's UI thread and waits for it.</summary>
+    ''' <summary>
+    ''' Runs Action on the game's UI thread and waits for it; fails when it throws, when what the
+    ''' player does in a modal window throws, or when it has not ended within two minutes.
+    ''' </summary>
     Public Sub Run(ByVal Action As Action)
         Dim Failure As Exception = Nothing
-        Invoker.Invoke(New MethodInvoker(Sub()
-                                             Try
-                                                 Action()
-                                             Catch ex As Exception
-                                                 Failure = ex
-                                             End Try
-                                         End Sub))
+        Dim Done As IAsyncResult = Invoker.BeginInvoke(New MethodInvoker(Sub()
+                                                                             Try
+                                                                                 Action()
+                                                                             Catch ex As Exception
+                                                                                 Failure = ex
+                                                                             End Try
+                                                                         End Sub))
+        Dim Until As Date = Now.AddMinutes(2)
+        Do Until Done.AsyncWaitHandle.WaitOne(100)
+            If Modal_Failure IsNot Nothing Then Failure = Modal_Failure : Exit Do
+            If Now > Until Then Failure = New TimeoutException("The game did not finish within two minutes") : Exit Do
+        Loop
+        Modal_Failure = Nothing
         If Failure IsNot Nothing Then Throw New TargetInvocationException(Failure)
     End Sub
 
@@ -102,12 +111,17 @@ Public Class GameFixture
     End Sub
 
     Private blnAnswer_Pending As Boolean
+    Private Modal_Failure As Exception
 
     Private Sub Post(ByVal Action As MethodInvoker)
         blnAnswer_Pending = True
         Invoker.BeginInvoke(New MethodInvoker(Sub()
                                                   blnAnswer_Pending = False
-                                                  Action()
+                                                  Try
+                                                      Action()
+                                                  Catch ex As Exception
+                                                      Modal_Failure = ex
+                                                  End Try
                                               End Sub))
     End Sub
 
