@@ -147,6 +147,8 @@ Public Class GameFixture
             Write_Blank_DB.db_User_PC()
         End If
         If Not Read_DB.db_User_Data() OrElse Not Read_DB.db_User_PC() Then Throw New InvalidOperationException("The user data failed to load")
+        ' The database patch flags as loader.Updates_Databases leaves them (the writers write the patched layouts).
+        Patch_109 = True : Patch_114 = True : Patch_115 = True
         ' With no profile yet the splash opens character creation, and the player has to create one.
         When_Shown(Of NewUser)(AddressOf Create_Player)
         Splash_First_Launch()
