@@ -65,6 +65,12 @@ Public Class DataTests
                      Dim strDatabase As String = strDatabase_DIR
                      strDatabase_DIR = Path.Combine(Path.GetTempPath(), "roundtrip" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
                      Directory.CreateDirectory(strDatabase_DIR)
+                     ' A new player has no finance, virus or news records yet, and no queued event with three values.
+                     Assert.True(Add.db_User_Finance("Round Trip", "Bank", "555-0100", 250, "4:00 PM 1.20.04"))
+                     Assert.True(Add.db_User_Virus("Round Trip", "A test virus", "Annoy", CFG.Antiviruses.AV2, ".exe", 1.5, "56k", "Ready", 1, 2, True, False, True,
+                                                   False, True, False, "smart", 30, 2, 60, 30, "1.20.04", "1.21.04", 0.1D, 0.25D, 0.5D, 0.75D, 0.9D, 500, 100))
+                     Assert.True(Add.db_User_News("Round Trip", "The Daily", "First line.\nSecond line."))
+                     Assert.True(Add.db_User_QUE("99", "4:00 PM 1.20.09", "Round Trip", "two", "three"))
                      Try
                          For Each strTable As String In {"User_Data", "User_PC", "User_Finance", "User_Virus", "User_Hardware", "User_Companies",
                                                         "User_QUE", "User_News", "User_Missions", "User_Servers", "User_File_Archive",
@@ -92,6 +98,18 @@ Public Class DataTests
                              Next
                          Next
                      Finally
+                         For idx As Short = 0 To intUser_QUE_Actual_Records - 1
+                             If User_QUE(idx).strOpt_Value1 = "Round Trip" Then Delete.db_User_QUE(idx)
+                         Next
+                         For idx As Short = 0 To intUser_Finance_Actual_Records - 1
+                             If User_Finance(idx).strContactNumber = "555-0100" Then Delete.db_User_Finance(idx)
+                         Next
+                         For idx As Short = 0 To intUser_Virus_Actual_Records - 1
+                             If User_Virus(idx).strName = "Round Trip" Then Delete.db_User_Virus(idx)
+                         Next
+                         For idx As Short = 0 To intUser_News_Actual_Records - 1
+                             If User_News(idx).strTopic = "Round Trip" Then Delete.db_User_News(idx)
+                         Next
                          Directory.Delete(strDatabase_DIR, True)
                          strDatabase_DIR = strDatabase
                      End Try
