@@ -95,7 +95,11 @@ Public Class GameFixture
                 Return
             End If
             Dim frmDialog As Dialog = TryCast(Modal_Form, Dialog)
-            If frmDialog IsNot Nothing AndAlso frmDialog.DialogResult = DialogResult.None Then
+            ' Mono keeps the last answer in DialogResult when the prompt shows again, so each showing is tracked.
+            If frmDialog IsNot Nothing AndAlso frmDialog IsNot Answered_Dialog Then
+                If Not blnDialog_Watched Then AddHandler frmDialog.VisibleChanged, Sub(s, a) If DirectCast(s, Form).Visible Then Answered_Dialog = Nothing
+                blnDialog_Watched = True
+                Answered_Dialog = frmDialog
                 Prompts.Add(frmDialog.lblMessage.Text)
                 Dim Result As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
                 If Not frmDialog.btnYes.Visible Then
@@ -111,6 +115,7 @@ Public Class GameFixture
     End Sub
 
     Private blnAnswer_Pending As Boolean
+    Private Answered_Dialog As Dialog, blnDialog_Watched As Boolean
     Private Modal_Failure As Exception
 
     Private Sub Post(ByVal Action As MethodInvoker)
