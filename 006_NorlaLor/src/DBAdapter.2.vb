@@ -56,6 +56,9 @@ Partial Public Module DBAdapter
                     If Patch_115 = False Then
                         User_Virus(idx).strOwner = Mid(decoded_line, idx_field, 10).Trim
                         idx_field += 10
+                    Else
+                        ' The file holds the current profile's records only.
+                        User_Virus(idx).strOwner = User_Data(idxUser_Data).strName
                     End If
                     User_Virus(idx).strName = Mid(decoded_line, idx_field, 20).Trim
                     idx_field += 20
@@ -181,6 +184,9 @@ Partial Public Module DBAdapter
                     If Patch_115 = False Then
                         User_Hardware(idx).strOwner = Mid(decoded_line, idx_field, 10).Trim
                         idx_field += 10
+                    Else
+                        ' The file holds the current profile's records only.
+                        User_Hardware(idx).strOwner = User_Data(idxUser_Data).strName
                     End If
                     User_Hardware(idx).strName = Mid(decoded_line, idx_field, 30).Trim
                     idx_field += 30
@@ -248,6 +254,9 @@ Partial Public Module DBAdapter
                     If Patch_115 = False Then
                         User_Companies(idx).strOwner = cint_to_Owner(Mid(decoded_line, idx_field, 2).Trim)
                         idx_field += 2
+                    Else
+                        ' The file holds the current profile's records only.
+                        User_Companies(idx).strOwner = User_Data(idxUser_Data).strName
                     End If
                     User_Companies(idx).strName = Mid(decoded_line, idx_field, 30).Trim
                     idx_field += 30

@@ -570,6 +570,9 @@ Partial Public Module DBAdapter
                         If Patch_115 = False Then
                             User_Finance(x).strOwner = Mid(strData, idxNXT, 10).Trim
                             idxNXT += 10
+                        Else
+                            ' The file holds the current profile's records only.
+                            User_Finance(x).strOwner = User_Data(idxUser_Data).strName
                         End If
                         User_Finance(x).strAccountNumber = Mid(strData, idxNXT, 10).Trim
                         idxNXT += 10

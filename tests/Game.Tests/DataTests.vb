@@ -19,6 +19,17 @@ Public Module Records
         Return lstRecords
     End Function
 
+    ''' <summary>
+    ''' The records read back equal the ones written, record by record. The server writer stores the
+    ''' antivirus as its class number: the player's own "PCQ 1.0" (Kernel.vb) comes back as class 0, "PCQ".
+    ''' </summary>
+    Public Sub Assert_Same(ByVal strTable As String, ByVal lstWritten As List(Of String), ByVal lstRead As List(Of String))
+        Assert.Equal(lstWritten.Count, lstRead.Count)
+        For idx As Integer = 0 To lstWritten.Count - 1
+            Assert.Equal(strTable & ": " & lstWritten(idx).Replace("strAntivirus=PCQ 1.0|", "strAntivirus=PCQ|"), strTable & ": " & lstRead(idx))
+        Next
+    End Sub
+
     Private Function As_Text(ByVal objValue As Object) As String
         ' The files write an empty text as a space, so a blank text reads back as "".
         If objValue Is Nothing OrElse (TypeOf objValue Is String AndAlso objValue.Trim() = "") Then Return ""
@@ -77,9 +88,7 @@ Public Class DataTests
                                                         "Data_People", "Data_Computers", "Data_Servers", "Data_File_Presets", "Data_MCFiles",
                                                         "Data_Ports", "Data_Missions", "Data_Companies", "Data_Hardware", "Data_Buildings",
                                                         "Data_Virus", "Data_Help", "Data_Dialogs"}
-                             ' The server writer stores the antivirus as its class number: the player's own
-                             ' "PCQ 1.0" (Kernel.vb) comes back as class 0, "PCQ".
-                             Dim lstBefore As List(Of String) = Records.Of_Table(strTable).ConvertAll(Function(r) r.Replace("strAntivirus=PCQ 1.0|", "strAntivirus=PCQ|"))
+                             Dim lstBefore As List(Of String) = Records.Of_Table(strTable)
                              Dim idxUser As Short = idxUser_Data, idxPC As Short = idxUser_PC
                              CallByName(Write_DB, "db_" & strTable, CallType.Method)
                              If strTable.StartsWith("Data_") Then
@@ -91,11 +100,7 @@ Public Class DataTests
                              End If
                              Assert.True(CallByName(Read_DB, "db_" & strTable, CallType.Method), strTable & " failed to read")
                              idxUser_Data = idxUser : idxUser_PC = idxPC
-                             Dim lstAfter As List(Of String) = Records.Of_Table(strTable)
-                             Assert.Equal(lstBefore.Count, lstAfter.Count)
-                             For idx As Integer = 0 To lstBefore.Count - 1
-                                 Assert.Equal(strTable & ": " & lstBefore(idx), strTable & ": " & lstAfter(idx))
-                             Next
+                             Records.Assert_Same(strTable, lstBefore, Records.Of_Table(strTable))
                          Next
                      Finally
                          For idx As Short = 0 To intUser_QUE_Actual_Records - 1

@@ -62,10 +62,10 @@ Public Class SavingTests
                      Perge_User_Databases()
                      Assert.True(Load_Users_Profile(GameFixture.Player_Name))
 
-                     Assert.Equal(lstData, Records.Of_Table("User_Data"))
-                     Assert.Equal(lstPC, Records.Of_Table("User_PC"))
+                     Records.Assert_Same("User_Data", lstData, Records.Of_Table("User_Data"))
+                     Records.Assert_Same("User_PC", lstPC, Records.Of_Table("User_PC"))
                      For Each strTable As String In User_Tables
-                         Assert.Equal(dicSaved(strTable), Records.Of_Table(strTable))
+                         Records.Assert_Same(strTable, dicSaved(strTable), Records.Of_Table(strTable))
                      Next
                      Assert.True(Do_Backups_Exist())
                      Boot_Up_And_Log_In(Game)
@@ -91,7 +91,7 @@ Public Class SavingTests
                          Assert.True(Load_Database_Backups())
                          Assert.Equal(strSaved, File.ReadAllText(strMissions))
                          Assert.True(Read_DB.db_User_Missions())
-                         Assert.Equal(lstMissions, Records.Of_Table("User_Missions"))
+                         Records.Assert_Same("User_Missions", lstMissions, Records.Of_Table("User_Missions"))
                      Finally
                          If File.ReadAllText(strMissions) <> strSaved Then File.WriteAllText(strMissions, strSaved)
                      End Try
