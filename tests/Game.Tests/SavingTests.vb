@@ -30,6 +30,28 @@ Public Module Player
 
 End Module
 
+''' <summary>
+''' The game's start-up in an application domain of its own: GD's module reads the registry once,
+''' when first used.
+''' </summary>
+Public Class Start_Up
+    Inherits MarshalByRefObject
+
+    ''' <summary>blnFirstUse after GD's start-up, and the registry's "Reset" after it.</summary>
+    Public Function First_Use() As String
+        Return blnFirstUse & " " & Tools.Tools.Return_Reg_Key("Reset")
+    End Function
+
+    Public Shared Function Run() As String
+        Dim Domain As AppDomain = AppDomain.CreateDomain("Start-up", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            Return DirectCast(Domain.CreateInstanceAndUnwrap(GetType(Start_Up).Assembly.FullName, GetType(Start_Up).FullName), Start_Up).First_Use()
+        Finally
+            AppDomain.Unload(Domain)
+        End Try
+    End Function
+End Class
+
 <Collection("Game")>
 Public Class SavingTests
     Private ReadOnly Game As GameFixture
@@ -70,6 +92,34 @@ Public Class SavingTests
                      Assert.True(Do_Backups_Exist())
                      Boot_Up_And_Log_In(Game)
                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The reset ResetDatabases schedules ("Reset" = "1"): the next start is a first use, and it
+    ''' stores "0" so that only one start resets. (That start's Load_Game then deletes the profiles, after
+    ''' its integrity check, which a test can't pass.)
+    ''' </summary>
+    <Fact>
+    Public Sub A_Scheduled_Reset_Makes_The_Next_Start_A_First_Use()
+        Dim strRegistry As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "registry")
+        Try
+            Tools.Tools.Create_Reg_Key("Reset", "1")
+            Wait_For_Registry(strRegistry, "1")
+            Assert.Equal("True 0", Start_Up.Run())
+            Tools.Tools.Create_Reg_Key("Reset", "0")
+            Wait_For_Registry(strRegistry, "0")
+            Assert.Equal("False 0", Start_Up.Run())
+        Finally
+            Tools.Tools.Create_Reg_Key("Reset", "0")
+        End Try
+    End Sub
+
+    ''' <summary>Mono writes the registry to its files a few seconds after a change.</summary>
+    Private Shared Sub Wait_For_Registry(ByVal strRegistry As String, ByVal strReset As String)
+        Dim Until As Date = Now.AddSeconds(15)
+        Do Until Now > Until OrElse Directory.GetFiles(strRegistry, "values.xml", SearchOption.AllDirectories).Any(Function(f) Text.RegularExpressions.Regex.IsMatch(File.ReadAllText(f), "name=""Reset""\s+type=""string"">" & strReset & "<"))
+            Threading.Thread.Sleep(200)
+        Loop
     End Sub
 
     ''' <summary>
