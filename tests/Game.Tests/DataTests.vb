@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports NorlaLor
 Imports Xunit
 
