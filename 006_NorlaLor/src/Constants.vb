@@ -17,6 +17,22 @@ Namespace Constants
         Public Const idx8 As Integer = 8
         Public Const idx9 As Integer = 9
 
+        ''' <summary>
+        ''' Queue codes under the names Kernel.10.vb requeues by (the same values as
+        ''' Ques.sctQUE_Identifiers). The offer and the mailbox poll share code 2, whose handler
+        ''' polls the vendor mailbox and repeats the offer while the player is not subscribed.
+        ''' </summary>
+        Public Enum QUE_ID As Short
+            [Error] = 0
+            Offer_SS_Subscription = 2
+            Subscription = 2
+            Private_Encrypt_Count_Down = 23
+            Public_Encrypt_Count_Down = 24
+            Decompress_Count_Down = 25
+            Compress_Count_Down = 26
+            SS_Subscription_Countdown = 28
+        End Enum
+
     End Class
 
 End Namespace

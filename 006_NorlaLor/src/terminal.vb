@@ -67,7 +67,7 @@ Partial Public Class terminal
         Download_Routing_Table()
         Download_PCQ()
 
-        Add.db_User_QUE(NPCRequest.Pleasent, FutureTime(10, 0, 0, False, False), "", "", "")
+        Add.db_User_QUE(1, FutureTime(10, 0, 0, False, False), "", "", "")
 
         idxLast_Command = 0
 
