@@ -268,4 +268,283 @@ Partial Module Kernel
     End Function
 #End Region
 
+    Partial Public Class Ques
+
+        ''' <summary>
+        ''' Set while Check runs, so a modal window opened by a handler (the clock keeps ticking
+        ''' behind it) cannot fire the same entries a second time.
+        ''' </summary>
+        Private blnChecking As Boolean
+
+        ''' <summary>
+        ''' Each game minute: fires the entries whose time has come, each once, then deletes them.
+        ''' The due entries are picked first, so entries that handlers add wait for a later minute;
+        ''' an entry a handler has already removed (Perge) or replaced in its slot is skipped.
+        ''' idxUser_QUE is on the entry while its handler runs.
+        ''' </summary>
+        Public Sub Check()
+            If blnChecking Then Exit Sub
+            blnChecking = True
+            Dim strNow As String = LocalTime("td")
+            Dim lngNow As Long = Time_Value(strNow)
+            Dim idxDue As New List(Of Short), strKeys As New List(Of String)
+            If Nav.db_User_QUE("first", True) Then
+                Do
+                    With User_QUE(idxUser_QUE)
+                        If .strTime_Date = strNow OrElse (Time_Value(.strTime_Date) > -1 AndAlso Time_Value(.strTime_Date) <= lngNow) Then
+                            idxDue.Add(idxUser_QUE) : strKeys.Add(Entry_Key(idxUser_QUE))
+                        End If
+                    End With
+                Loop While Nav.db_User_QUE("next", True)
+            End If
+            Try
+                For i As Integer = 0 To idxDue.Count - 1
+                    Dim idx As Short = idxDue(i)
+                    If User_QUE(idx).blnActive_Record AndAlso Entry_Key(idx) = strKeys(i) Then
+                        idxUser_QUE = idx
+                        With User_QUE(idx)
+                            Fire(.strID, .strOpt_Value1, .strOpt_Value2, .strOpt_Value3)
+                        End With
+                        If User_QUE(idx).blnActive_Record AndAlso Entry_Key(idx) = strKeys(i) Then Delete.db_User_QUE(idx)
+                    End If
+                Next
+            Finally
+                blnChecking = False
+            End Try
+        End Sub
+
+        Private Function Entry_Key(ByVal idx As Short) As String
+            With User_QUE(idx)
+                Return .strID & vbTab & .strTime_Date & vbTab & .strOpt_Value1 & vbTab & .strOpt_Value2 & vbTab & .strOpt_Value3
+            End With
+        End Function
+
+        ''' <summary>
+        ''' "h:mm AM m.dd.yy" (LocalTime("td"), 30-day months) in minutes, or -1 when it is not in
+        ''' that form.
+        ''' </summary>
+        Private Function Time_Value(ByVal strTime_Date As String) As Long
+            Try
+                Dim strParts() As String = Split(Trim(strTime_Date), " ")
+                Dim strClock() As String = Split(strParts(0), ":")
+                Dim strDate() As String = Split(strParts(2), ".")
+                Dim lngHour As Long = CLng(strClock(0)) Mod 12
+                If strParts(1).ToUpper = "PM" Then lngHour += 12
+                Return (((CLng(strDate(2)) * 12 + CLng(strDate(0)) - 1) * 30 + CLng(strDate(1)) - 1) * 24 + lngHour) * 60 + CLng(strClock(1))
+            Catch
+                Return -1
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Numeric IDs go to their handlers by the codes of sctQUE_Identifiers; any other ID is a
+        ''' virus purpose and its infection code.
+        ''' </summary>
+        Private Sub Fire(ByVal strID As String, ByVal strValue1 As String, ByVal strValue2 As String, ByVal strValue3 As String)
+            If Not IsNumeric(strID) Then Virus(strID, strValue1, strValue2) : Exit Sub
+            Select Case CShort(strID)
+                Case sctQUE_Identifiers.CMDPrompt : Form_Operator.CMDPrompt(strValue1, strValue2)
+                Case sctQUE_Identifiers.Refresh_Dynamic_Streets
+                    Form_Operator.Refresh_Window_The_Street()
+                    Add.db_User_QUE(CStr(sctQUE_Identifiers.Refresh_Dynamic_Streets), FutureTime(CShort(RandomNumber.Generate(100, 200, 0)), 0, 0, False, False), "", "", "")
+                Case sctQUE_Identifiers.Check_SS_Subscription
+                    ' Polls the vendor mailbox; while the player is not subscribed the offer comes back.
+                    Subscription()
+                    If Retrieve_SS_Subscription_Status() = False Then Offer_SS_Subscription()
+                Case sctQUE_Identifiers.Inactive_Mission : Inactive_Mission()
+                Case sctQUE_Identifiers.Evaluate_Mission : Evaluate_Mission()
+                Case sctQUE_Identifiers.Pre_Evaluate_Mission : Pre_Evaluate_Mission()
+                Case sctQUE_Identifiers.Alert_Admin : Alert_Admin(strValue1)
+                Case sctQUE_Identifiers.Admin_Trace : Admin_Trace(CShort(strValue1), CShort(strValue2))
+                Case sctQUE_Identifiers.Refresh_Terminal : Form_Operator.Refresh_Terminal()
+                Case sctQUE_Identifiers.Create_Email : Email(strValue2)
+                Case sctQUE_Identifiers.Program_Login_Generator : Generator_Done("generator.exe", "Login Generator --> Username: " & strValue1)
+                Case sctQUE_Identifiers.Program_Library_Generator : Generator_Done("library.exe", "Brute Force Dictionary --> Password: " & strValue2)
+                Case sctQUE_Identifiers.Expire_Server : Server_Expired(strValue1)
+                Case sctQUE_Identifiers.Check_Server_Integrity : Server_Integrity(strValue1)
+                Case sctQUE_Identifiers.Antivirus_Passive_Scan : Antivirus_Scan(strValue1)
+                Case sctQUE_Identifiers.Antivirus_Active_Scan : Antivirus_Active_Scan(strValue1, strValue2)
+                Case sctQUE_Identifiers.Launch_Virus : Launching_Virus(strValue1)
+                Case sctQUE_Identifiers.Launch_Exploit_Script : Unlock_Server_Port(CShort(strValue1), strValue2)
+                Case sctQUE_Identifiers.CMD_Upload : Upload(strValue1, strValue2, strValue3)
+                Case sctQUE_Identifiers.CMD_Download : Download(strValue1, strValue2)
+                Case sctQUE_Identifiers.CMD_Copy : Copy(strValue1, strValue2)
+                Case sctQUE_Identifiers.Program_IPScan
+                    If Scan_Finished("ipscan", sctQUE_Identifiers.Program_IPScan, strValue1, strValue2) Then IP_Scanner()
+                Case sctQUE_Identifiers.Program_PScan
+                    If Scan_Finished("pscan", sctQUE_Identifiers.Program_PScan, strValue1, strValue2) Then Port_Scanner(strValue2)
+                Case sctQUE_Identifiers.Program_Decrypt : Decrypt_Countdown(CShort(strValue1), strValue2)
+                Case sctQUE_Identifiers.Program_Encrypt : Encrypt_Countdown(CShort(strValue1), strValue2)
+                Case sctQUE_Identifiers.Program_Decompress : Decompress_Countdown(CShort(strValue1), strValue2)
+                Case sctQUE_Identifiers.Program_Compress : Compress_Countdown(CShort(strValue1), strValue2)
+                Case sctQUE_Identifiers.Collect_SS_Fees : SS_Fees_Due()
+                Case sctQUE_Identifiers.Build_Virus : Ordered_Virus(strValue1)
+                Case sctQUE_Identifiers.Recode_Virus : Recode_Virus(strValue1)
+                Case sctQUE_Identifiers.Note_Alarm : Form_Operator.Message_Prompt("Note Alarm: " & strValue1.Replace(".nts", ""), False, 1, True, True)
+                Case sctQUE_Identifiers.Collect_Loan_Ammount : Loan()
+                Case sctQUE_Identifiers.Company_Affiliations_Scramble : Affiliation_Scramble()
+                Case sctQUE_Identifiers.Refresh_Server_WANIP : Release_NonStatic_IP_Address(strValue1)
+                Case sctQUE_Identifiers.Virus_Breakout : Breakout()
+                Case sctQUE_Identifiers.Loose_Virus : Loose_Virus(strValue1)
+                Case sctQUE_Identifiers.News_Broadcast : Add.db_User_News(strValue1, strValue2, strValue3)
+                Case sctQUE_Identifiers.Force_User_To_Prison : Form_Operator.Launch_FBI_Arrest()
+                Case sctQUE_Identifiers.User_IS_Being_Killed
+                    Form_Operator.Launch_Arrest("During the night somebody broke into your apartment.  You were found dead the next morning.", 0)
+                Case sctQUE_Identifiers.Auto_Disconnect_User
+                    ' Only while the player is still on the host that raised the alarm.
+                    If strValue1 = strCurrent_Host_WAN_IP AndAlso strValue1 <> User_PC(idxUser_PC).strIP Then Form_Operator.Auto_Disconnect(True)
+                Case sctQUE_Identifiers.Bank_Servers_Going_Offline : Bank_Servers_Offline()
+                Case sctQUE_Identifiers.Apocalypse_Begins
+                    ' Every defense system aborted: the story ends (47); otherwise the world does.
+                    If Evaluate_Apocalypse() Then
+                        Add.db_User_QUE(CStr(sctQUE_Identifiers.End_Game), FutureTime(1, 0, 0, False, False), "", "", "")
+                    Else
+                        Dim frmApocalypse As New Apocalypse
+                        frmApocalypse.Reload()
+                    End If
+                Case sctQUE_Identifiers.Delayed_Game_CRC_Verifier : Delayed_Game_CRC_Check()
+                Case sctQUE_Identifiers.End_Game
+                    Dim frmThe_End As New The_End
+                    frmThe_End.Reload()
+            End Select
+        End Sub
+
+        ''' <summary>
+        ''' The generator's result is shown while its task still runs, and the task ends.
+        ''' </summary>
+        Private Sub Generator_Done(ByVal strTask_Name As String, ByVal strResult As String)
+            If Retrieve_Task_Number(strTask_Name) = -1 Then Exit Sub
+            Form_Operator.CMDPrompt(strResult, "FOUND")
+            End_Proccess(strTask_Name, -1)
+        End Sub
+
+        ''' <summary>
+        ''' Scans the server again while its admin is alerted and the player is on it; strInterval
+        ''' is the minutes between scans (Alert_Admin).
+        ''' </summary>
+        Private Sub Antivirus_Active_Scan(ByVal strWANIP_Address As String, ByVal strInterval As String)
+            Antivirus_Scan(strWANIP_Address)
+            If blnAdmin_Alerted AndAlso strCurrent_Host_WAN_IP = strWANIP_Address Then
+                Add.db_User_QUE(CStr(sctQUE_Identifiers.Antivirus_Active_Scan), FutureTime(CShort(strInterval), 0, 0, False, False), strWANIP_Address, strInterval, "")
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Takes one minute off a transfer; True when it has arrived.
+        ''' </summary>
+        Private Function Transfer_Arrived(ByRef strRemaining As String) As Boolean
+            If CDbl(strRemaining) <= 1 Then Return True
+            strRemaining = CStr(CShort(CDbl(strRemaining) - 1))
+            Return False
+        End Function
+
+        Private Sub Upload(ByVal strFile_Path As String, ByVal strRemaining As String, ByVal strRemote_Directory As String)
+            If Not Transfer_Arrived(strRemaining) Then
+                Add.db_User_QUE(CStr(sctQUE_Identifiers.CMD_Upload), FutureTime(1, 0, 0, False, False), strFile_Path, strRemaining, strRemote_Directory)
+                Exit Sub
+            End If
+            Dim idxOrigin As Short = idxUser_File_Archive
+            ' The file goes to the host the player is still connected to.
+            If strCurrent_Host_WAN_IP <> User_PC(idxUser_PC).strIP AndAlso Search.db_User_File_Archive(strFile_Path, "users", False) Then
+                With User_File_Archive(idxUser_File_Archive)
+                    Add.db_User_File_Archive(strCurrent_Host_WAN_IP, .strFile_Name, strRemote_Directory, .strFile_Type, .intFile_Size, .intEncrypted, .intCompressed, "Get Local Date", False, .strFile_Data, True, True, True)
+                End With
+                Form_Operator.CMDPrompt("File Upload Complete : " & strRemote_Directory & Trim_Filename(strFile_Path), "DONE")
+            Else
+                Form_Operator.CMDPrompt("File Upload Failed : " & strFile_Path, "ERROR")
+            End If
+            idxUser_File_Archive = idxOrigin
+        End Sub
+
+        Private Sub Download(ByVal strFile_Path As String, ByVal strRemaining As String)
+            If Not Transfer_Arrived(strRemaining) Then
+                Add.db_User_QUE(CStr(sctQUE_Identifiers.CMD_Download), FutureTime(1, 0, 0, False, False), strFile_Path, strRemaining, "")
+                Exit Sub
+            End If
+            Dim idxOrigin As Short = idxUser_File_Archive
+            ' From the host the player is still connected to, to the same path on the PC.
+            If strCurrent_Host_WAN_IP <> User_PC(idxUser_PC).strIP AndAlso Search.db_User_File_Archive(strFile_Path, strCurrent_Host_WAN_IP, False) Then
+                With User_File_Archive(idxUser_File_Archive)
+                    Add.db_User_File_Archive("users", .strFile_Name, .strFile_Directory, .strFile_Type, .intFile_Size, .intEncrypted, .intCompressed, "Get Local Date", False, .strFile_Data, True, True, True)
+                End With
+                Form_Operator.CMDPrompt("File Download Complete : " & strFile_Path, "DONE")
+            Else
+                Form_Operator.CMDPrompt("File Download Failed : " & strFile_Path, "ERROR")
+            End If
+            idxUser_File_Archive = idxOrigin
+        End Sub
+
+        ''' <summary>
+        ''' strTimeline_Index holds the minutes left and the source's archive index, 10 characters
+        ''' each (CMD_Copy_File).
+        ''' </summary>
+        Private Sub Copy(ByVal strTimeline_Index As String, ByVal strDestination_File_Path As String)
+            Dim strRemaining As String = Mid(strTimeline_Index, 1, 10).Trim
+            Dim idxSource As Short = CShort(Mid(strTimeline_Index, 11, 10).Trim)
+            If Not Transfer_Arrived(strRemaining) Then
+                Add.db_User_QUE(CStr(sctQUE_Identifiers.CMD_Copy), FutureTime(1, 0, 0, False, False), strRemaining.PadRight(10) & CStr(idxSource).PadRight(10), strDestination_File_Path, "")
+                Exit Sub
+            End If
+            With User_File_Archive(idxSource)
+                Add.db_User_File_Archive("users", Trim_Filename(strDestination_File_Path), Trim_Filepath(strDestination_File_Path), Trim_File_Extension(strDestination_File_Path), .intFile_Size, .intEncrypted, .intCompressed, "Get Local Date", False, .strFile_Data, True, True, True)
+            End With
+            Form_Operator.CMDPrompt("File Copy Complete : " & strDestination_File_Path, "DONE")
+        End Sub
+
+        ''' <summary>
+        ''' One scan tick in the countdowns' steps (CPU% / 100 * benchmark / 20, at least 1). False
+        ''' and requeued while work is left; False without requeue once the task was ended.
+        ''' </summary>
+        Private Function Scan_Finished(ByVal strTask_Name As String, ByVal intID As Short, ByVal strRemaining As String, ByVal strWANIP_Address As String) As Boolean
+            Dim intTask As Short = Retrieve_Task_Number(strTask_Name)
+            If intTask = -1 Then Return False
+            Dim intStep As Short = CShort(Task_Manager(intTask).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
+            If intStep <= 0 Then intStep = 1
+            Dim intRemaining As Short = CShort(CDbl(strRemaining) - intStep)
+            If intRemaining <= 0 Then Return True
+            Task_Manager(intTask).intETA_In_Minutes = CShort(intRemaining / intStep)
+            Add.db_User_QUE(CStr(intID), FutureTime(1, 0, 0, False, False), CStr(intRemaining), strWANIP_Address, "")
+            Return False
+        End Function
+
+        ''' <summary>
+        ''' Lists the ports the server runs, each open or closed, then ends the port scanner.
+        ''' </summary>
+        Private Sub Port_Scanner(ByVal strWANIP_Address As String)
+            Dim tmpIndex As Short = idxUser_Servers
+            Dim idxPort As Short
+            Add.db_User_QUE(CStr(sctQUE_Identifiers.CMDPrompt), FutureTime(1, 0, 0, False, False), "line", "", "")
+            If IS_Active_IP_Address(strWANIP_Address) Then
+                For Each strPort As String In Split(User_Servers(idxUser_Servers).strRunning_Ports & "", "*")
+                    If strPort <> "" Then
+                        idxPort = Retrieve_Port_Index(CShort(strPort))
+                        Add.db_User_QUE(CStr(sctQUE_Identifiers.CMDPrompt), FutureTime(1, 0, 0, False, False), "Port: " & strPort & " " & If(idxPort > -1, Data_Ports(idxPort).strName.Trim, "") & _
+                            If(IS_Open_Port(idxUser_Servers, strPort), " open", " closed"), "", "")
+                    End If
+                Next
+            Else
+                Add.db_User_QUE(CStr(sctQUE_Identifiers.CMDPrompt), FutureTime(1, 0, 0, False, False), "Remote Host Unreachable", "Error", "")
+            End If
+            Add.db_User_QUE(CStr(sctQUE_Identifiers.CMDPrompt), FutureTime(1, 0, 0, False, False), "line", "", "")
+            Add.db_User_QUE(CStr(sctQUE_Identifiers.CMDPrompt), FutureTime(1, 0, 0, False, False), "Terminating Port Scanner", "EXIT", "")
+            End_Proccess("pscan", -1)
+            idxUser_Servers = tmpIndex
+        End Sub
+
+        ''' <summary>
+        ''' Queued once (Identify_Bank_Server_Going_Offline) when a bank server drops: the news
+        ''' reports the bank servers still offline.
+        ''' </summary>
+        Private Sub Bank_Servers_Offline()
+            Dim tmpIndex As Short = idxUser_Servers
+            Dim strOffline As String = ""
+            For idxBank As Short = 0 To CShort(CFG.BankServer_IPS.GetLength(0) - 1)
+                If Search.db_User_Servers(CFG.BankServer_IPS(idxBank), False) AndAlso User_Servers(idxUser_Servers).blnSystem_Operable = False Then strOffline &= " " & CFG.BankServer_IPS(idxBank)
+            Next
+            If strOffline <> "" Then Add.db_User_News("Bank Servers Going Offline", "All", "Bank servers have gone offline after an attack:" & strOffline)
+            idxUser_Servers = tmpIndex
+        End Sub
+
+    End Class
+
 End Module
