@@ -95,7 +95,11 @@ Public Class GameFixture
                 Return
             End If
             Dim frmDialog As Dialog = TryCast(Modal_Form, Dialog)
-            If frmDialog IsNot Nothing AndAlso frmDialog.DialogResult = DialogResult.None Then
+            ' Mono keeps the last answer in DialogResult when the prompt shows again, so each showing is tracked.
+            If frmDialog IsNot Nothing AndAlso frmDialog IsNot Answered_Dialog Then
+                If Not blnDialog_Watched Then AddHandler frmDialog.VisibleChanged, Sub(s, a) If DirectCast(s, Form).Visible Then Answered_Dialog = Nothing
+                blnDialog_Watched = True
+                Answered_Dialog = frmDialog
                 Prompts.Add(frmDialog.lblMessage.Text)
                 Dim Result As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
                 If Not frmDialog.btnYes.Visible Then
@@ -111,6 +115,7 @@ Public Class GameFixture
     End Sub
 
     Private blnAnswer_Pending As Boolean
+    Private Answered_Dialog As Dialog, blnDialog_Watched As Boolean
     Private Modal_Failure As Exception
 
     Private Sub Post(ByVal Action As MethodInvoker)
@@ -147,6 +152,8 @@ Public Class GameFixture
             Write_Blank_DB.db_User_PC()
         End If
         If Not Read_DB.db_User_Data() OrElse Not Read_DB.db_User_PC() Then Throw New InvalidOperationException("The user data failed to load")
+        ' The database patch flags as loader.Updates_Databases leaves them (the writers write the patched layouts).
+        Patch_109 = True : Patch_114 = True : Patch_115 = True
         ' With no profile yet the splash opens character creation, and the player has to create one.
         When_Shown(Of NewUser)(AddressOf Create_Player)
         Splash_First_Launch()
