@@ -20,10 +20,10 @@ Public Class NewCharacterTests
                      Game.When_Shown(Of intro)(Sub(frmIntro)
                                                    Scenes.Add(frmIntro.lblDialog.Text)
                                                    Do Until frmIntro.btnYES.Visible
-                                                       Click_On(frmIntro.pic)
+                                                       Click(frmIntro.pic)
                                                        Scenes.Add(frmIntro.lblDialog.Text)
                                                    Loop
-                                                   Click_On(frmIntro.btnYES)
+                                                   Click(frmIntro.btnYES)
                                                End Sub)
                      Game.When_Shown(Of NewUser)(Sub(frmNewUser)
                                                      frmNewUser.txtPassword.Text = "pass"
@@ -42,13 +42,13 @@ Public Class NewCharacterTests
                                                      frmNewUser.D_Decreasor.PerformClick()
                                                      frmNewUser.I_Increasor.PerformClick()
                                                      frmNewUser.I_Increasor.PerformClick()
-                                                     Click_On(frmNewUser.picCharacter3)
+                                                     Click(frmNewUser.picCharacter3)
                                                      Portrait = frmNewUser.picCharacter2.Image
                                                      frmNewUser.chkFreelance.Checked = False
                                                      frmNewUser.btnCreate.PerformClick()
                                                      If frmNewUser.Visible Then frmNewUser.btnCancel.PerformClick()
                                                  End Sub)
-                     Click_On(frmSplash.btnNew_User)
+                     Click(frmSplash.btnNew_User)
 
                      ' Sixteen scenes, the player's alias in them, and the question at the last.
                      Assert.Equal(16, Scenes.Count)
@@ -66,8 +66,8 @@ Public Class NewCharacterTests
 
                      ' Back to Tester; rookie goes.
                      frmSplash = To_Splash(Game)
-                     If frmSplash.lblUser_Name.Text <> "rookie" Then Click_On(frmSplash.btnNext)
-                     Click_On(frmSplash.btnDelete_User)
+                     If frmSplash.lblUser_Name.Text <> "rookie" Then Click(frmSplash.btnNext)
+                     Click(frmSplash.btnDelete_User)
                      Back_To_Tester(Game, frmSplash)
                  End Sub)
     End Sub

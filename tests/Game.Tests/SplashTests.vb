@@ -1,20 +1,14 @@
-Imports System.Reflection
 Imports NorlaLor
 Imports Xunit
 
 ''' <summary>The way from the desktop to the splash and back, as the player goes.</summary>
 Friend Module Splash_Visit
 
-    ''' <summary>A click on a picture or label (they have no PerformClick).</summary>
-    Public Sub Click_On(ByVal ctlControl As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlControl, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Logs off and shuts the computer down: the splash shows.</summary>
     Public Function To_Splash(ByVal Game As GameFixture) As Splash
         Dim frmDesktop As mypc_desktop = Game.Open_Form(Of mypc_desktop)()
-        Click_On(frmDesktop.picDesktop_Logoff)
-        Click_On(frmDesktop.picDesktop_Shutdown)
+        Click(frmDesktop.picDesktop_Logoff)
+        Click(frmDesktop.picDesktop_Shutdown)
         Dim frmSplash As Splash = Game.Open_Form(Of Splash)()
         Assert.NotNull(frmSplash)
         Game.Pump(200)
@@ -25,10 +19,10 @@ Friend Module Splash_Visit
     Public Sub Back_To_Tester(ByVal Game As GameFixture, ByVal frmSplash As Splash)
         For intProfile As Integer = 1 To intUser_Data_Records
             If frmSplash.lblUser_Name.Text = GameFixture.Player_Name Then Exit For
-            Click_On(frmSplash.btnNext)
+            Click(frmSplash.btnNext)
         Next
         Assert.Equal(GameFixture.Player_Name, frmSplash.lblUser_Name.Text)
-        Click_On(frmSplash.btnBoot_Up)
+        Click(frmSplash.btnBoot_Up)
         Dim frmDesktop As mypc_desktop = Game.Open_Form(Of mypc_desktop)()
         frmDesktop.txtUser_Name.Text = GameFixture.Player_Name
         frmDesktop.txtPassword.Text = GameFixture.Player_Password
@@ -64,7 +58,7 @@ Public Class SplashTests
                                                      frmNewUser.btnCreate.PerformClick()
                                                      If frmNewUser.Visible Then frmNewUser.btnCancel.PerformClick()
                                                  End Sub)
-                     Click_On(frmSplash.btnNew_User)
+                     Click(frmSplash.btnNew_User)
                      ' A new character goes straight to its desktop, logged in.
                      Assert.True(blnUser_Logged_In)
                      Assert.Equal("rival", User_Data(idxUser_Data).strName)
@@ -73,7 +67,7 @@ Public Class SplashTests
 
                      Dim Names As New List(Of String)
                      For Each btnBrowse As Control In {frmSplash.btnBack, frmSplash.btnNext}
-                         Click_On(btnBrowse)
+                         Click(btnBrowse)
                          Names.Add(frmSplash.lblUser_Name.Text)
                          Assert.StartsWith(User_Data(idxUser_Data).strName & " is currently located in " & User_Data(idxUser_Data).strLocation &
                                            " with " & FormatCurrency(User_Data(idxUser_Data).intCash) & " on hand", frmSplash.lblInfo.Text)
@@ -82,12 +76,12 @@ Public Class SplashTests
                      Assert.Equal(2, Names.Distinct().Count())
 
                      ' Delete User asks first: No keeps the profile.
-                     If frmSplash.lblUser_Name.Text <> "rival" Then Click_On(frmSplash.btnNext)
+                     If frmSplash.lblUser_Name.Text <> "rival" Then Click(frmSplash.btnNext)
                      Game.Answer(DialogResult.No)
-                     Click_On(frmSplash.btnDelete_User)
+                     Click(frmSplash.btnDelete_User)
                      Assert.Equal("Are you sure you want to delete rival?", Game.Prompts.Last())
                      Assert.Equal(2, intUser_Data_Records)
-                     Click_On(frmSplash.btnDelete_User)
+                     Click(frmSplash.btnDelete_User)
                      Assert.Equal(1, intUser_Data_Records)
                      Assert.Equal(GameFixture.Player_Name, frmSplash.lblUser_Name.Text)
 
@@ -100,23 +94,23 @@ Public Class SplashTests
         Game.Run(Sub()
                      Dim frmSplash As Splash = To_Splash(Game)
 
-                     Click_On(frmSplash.btnOptions)
+                     Click(frmSplash.btnOptions)
                      Dim frmOptions As OPTIONS = Game.Open_Form(Of OPTIONS)()
                      Assert.NotNull(frmOptions)
-                     Click_On(frmOptions.btnOptions_Exit)
+                     Click(frmOptions.btnOptions_Exit)
                      Assert.Null(Game.Open_Form(Of OPTIONS)())
                      frmSplash = Game.Open_Form(Of Splash)()
                      Game.Pump(200)
 
-                     Click_On(frmSplash.btnCredits)
+                     Click(frmSplash.btnCredits)
                      Assert.True(frmSplash.Credits.Visible)
                      Assert.Same(GFX.Backdrop_Credits, frmSplash.lblCredits.BackgroundImage)
-                     Click_On(frmSplash.lblCredits)
+                     Click(frmSplash.lblCredits)
                      Assert.False(frmSplash.Credits.Visible)
                      Game.Pump(200)
 
                      ' No browser here: Help shows where its page is.
-                     Click_On(frmSplash.btnHelp)
+                     Click(frmSplash.btnHelp)
                      Assert.EndsWith(strHelp_DIR & "index.htm", Game.Prompts.Last())
 
                      Back_To_Tester(Game, frmSplash)
