@@ -33,14 +33,15 @@ Public Class NewCharacterTests
                                                      frmNewUser.btnCreate.PerformClick()
                                                      Assert.Equal("You must distribute all of your skill points.", Game.Prompts.Last())
                                                      Assert.True(frmNewUser.Visible)
+                                                     ' A stat stops at 5, and spent points stop the rest.
                                                      For intPoint As Integer = 1 To 6
                                                          frmNewUser.S_Increasor.PerformClick()
-                                                         frmNewUser.D_Increasor.PerformClick()
                                                      Next
-                                                     ' A stat stops at 5: the sixth point is left to spend.
                                                      Assert.Equal(5 * 16, frmNewUser.S_Slider.Width)
-                                                     frmNewUser.D_Decreasor.PerformClick()
+                                                     frmNewUser.D_Increasor.PerformClick()
+                                                     frmNewUser.D_Increasor.PerformClick()
                                                      frmNewUser.I_Increasor.PerformClick()
+                                                     frmNewUser.D_Decreasor.PerformClick()
                                                      frmNewUser.I_Increasor.PerformClick()
                                                      Click(frmNewUser.picCharacter3)
                                                      Portrait = frmNewUser.picCharacter2.Image
@@ -57,7 +58,7 @@ Public Class NewCharacterTests
                      ' The first desktop, logged in, with the tutorial.
                      Assert.True(blnUser_Logged_In)
                      Assert.Equal("rookie", User_Data(idxUser_Data).strName)
-                     Assert.Equal({3, 4, 5}, {User_Data(idxUser_Data).intIntel, User_Data(idxUser_Data).intDex, User_Data(idxUser_Data).intStrength})
+                     Assert.Equal({2, 2, 5}, {User_Data(idxUser_Data).intIntel, User_Data(idxUser_Data).intDex, User_Data(idxUser_Data).intStrength})
                      Assert.Same(Portrait, GFX.Photo_People(User_Data(idxUser_Data).intCharacter))
                      Assert.NotNull(Game.Open_Form(Of mypc_desktop)())
                      Assert.NotNull(Game.Open_Form(Of assistant)())
