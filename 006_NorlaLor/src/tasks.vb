@@ -93,10 +93,10 @@ Public Class tasks
     Private Sub btnEnd_Task_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd_Task.Click
         Dim boolFound As Boolean
         Dim intLetter As Int16 = 1
-        Dim strFinds As String
+        Dim strFinds As String = Task_Manager(Proccess_ID).strTask_Name.ToLower
         If Task_Manager(Proccess_ID).blnUser_Initiated Then
-            ' strFinds is the name up to its first space, in lower case. If the name has no space
-            ' before its last character, it stays Nothing.
+            ' strFinds is the name up to its first space, in lower case, or the whole name (pscan,
+            ' ipscan) when it has none.
             Do Until boolFound = True Or intLetter = Len(Task_Manager(Proccess_ID).strTask_Name)
                 If Mid(Task_Manager(Proccess_ID).strTask_Name, intLetter, 1) = " " Then
                     strFinds = Mid(Task_Manager(Proccess_ID).strTask_Name, 1, intLetter - 1).ToLower

@@ -87,13 +87,28 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
-    Public Sub Sidebar_Button_Shows_And_Hides_The_Task_Manager()
+    Public Sub Sidebar_Task_Manager_Lists_Tasks_Sets_Priority_And_Ends_A_Task()
         Game.Run(Sub()
                      Dim frmDesktop As mypc_desktop = Desktop()
+                     ' A user task as the terminal's pscan: command starts one.
+                     Assert.True(Start_Proccess("pscan", 3, "121.54.97.35", "", True))
                      Click(frmDesktop.btnSidebar)
                      Dim frmTasks As tasks = Game.Open_Form(Of tasks)()
                      Assert.NotNull(frmTasks)
                      Assert.Contains(frmTasks.lstTasks.Items.Cast(Of String), Function(s) s.Contains("system tasks"))
+                     frmTasks.lstTasks.SelectedIndex = frmTasks.lstTasks.Items.Cast(Of String).ToList().FindIndex(Function(s) s.Contains("pscan"))
+                     Assert.Contains("Normal", frmTasks.lstTasks.SelectedItem.ToString())
+                     frmTasks.btnPriority5.PerformClick()
+                     Assert.Contains("Very High", frmTasks.lstTasks.SelectedItem.ToString())
+                     ' A program's own task keeps its priority: only user tasks take one.
+                     frmTasks.lstTasks.SelectedIndex = frmTasks.lstTasks.Items.Cast(Of String).ToList().FindIndex(Function(s) s.Contains("system tasks"))
+                     frmTasks.btnPriority5.PerformClick()
+                     Assert.Contains("Very Low", frmTasks.lstTasks.SelectedItem.ToString())
+                     frmTasks.btnEnd_Task.PerformClick()
+                     Assert.Contains(frmTasks.lstTasks.Items.Cast(Of String), Function(s) s.Contains("system tasks"))
+                     frmTasks.lstTasks.SelectedIndex = frmTasks.lstTasks.Items.Cast(Of String).ToList().FindIndex(Function(s) s.Contains("pscan"))
+                     frmTasks.btnEnd_Task.PerformClick()
+                     Assert.DoesNotContain(frmTasks.lstTasks.Items.Cast(Of String), Function(s) s.Contains("pscan"))
                      Click(frmDesktop.btnSidebar)
                      Assert.Null(Game.Open_Form(Of tasks)())
                  End Sub)
