@@ -131,15 +131,14 @@ Public Class notes
         ' The size argument is CInt of characters / 1000, which rounds half to even. A note under
         ' 500 characters gives 0, 2500 gives 2 and 3500 gives 4.
         Call GD.Add.db_User_File_Archive("users", txtSubject.Text & strNote_File_Extension, strNotes_Filepath, strNote_File_Extension, CInt(Len(strNew_Note_File) / 1000), 0, 0, "Get Local Date", False, strNew_Note_File, True, False, True)
-        ' Any reminder already queued under type 31 for the selected file is removed first, so
+        ' Any reminder already queued under type 31 for the saved file is removed first, so
         ' that saving again does not leave a second reminder. The 31 must match the one passed to
         ' db_User_QUE below.
-        Kernel.QCheck.Perge(31, Get_Filename())
+        Kernel.QCheck.Perge(31, txtSubject.Text & strNote_File_Extension)
 
         If chkAlarm.Checked = True Then
-            ' This runs before Download_Notes_List resets the selection, because Get_Filename
-            ' reads the selected row.
-            Call GD.Add.db_User_QUE(31, txtAlarm_Time.Text, Get_Filename(), "", "")
+            ' The reminder names the saved file; a new note is not the selected row.
+            Call GD.Add.db_User_QUE(31, txtAlarm_Time.Text, txtSubject.Text & strNote_File_Extension, "", "")
         End If
 
         btnDelete.Visible = True
