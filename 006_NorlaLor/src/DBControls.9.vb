@@ -211,7 +211,9 @@ Partial Module DBControls
                 If db_User_File_Archive = False Then
                     ' The fallback uses the address without padding and strFull_Key in the
                     ' caller's original case. It stops on the first match and leaves the index
-                    ' there.
+                    ' there. The binary pass may have left the index past the last record, where the
+                    ' navigator refuses even "first", so the walk starts from the top.
+                    GD.idxUser_File_Archive = 0
                     If GD.Nav.db_User_File_Archive("first", True) = True Then
                         Do
                             If GD.User_File_Archive(GD.idxUser_File_Archive).strIP_Address = strWANIP_Address Then

@@ -8,7 +8,7 @@ Partial Public Class terminal
         ' Pairs of syntax and description, in the order of Command_Identifier.
         Dim strHelp() As String = {"cls:", "Clear the terminal", _
             "help:", "List the terminal commands", _
-            "write_log:", "Save the terminal to a log file", _
+            "write_log:", "Save the terminal to a log", _
             "c:\[Folder or File]", "List a folder or open a file", _
             "l:\[Folder or File]", "The same on your own PC", _
             "..", "Up one folder", _
@@ -98,6 +98,9 @@ Partial Public Class terminal
                         ' idxUser_Servers is on the server since IS_Active_IP_Address. The login
                         ' is finished by CMD_User_Login, which takes the name and then the password.
                         strConnected_to_IP = strArgument1
+                        ' A server's files exist from its first connection on, for a week (queue code 11).
+                        Generate_Server_File_Archive(strArgument1, "PastTime", "1 Week")
+                        Sort.db_User_File_Archive()
                         strRequired_WAN_Login_Name = Retrieve_Server_Login_Username(idxUser_Servers)
                         strRequired_WAN_Login_Pass = Retrieve_Server_Login_Password(idxUser_Servers)
                         blnAwaiting_WAN_Login_Name = True

@@ -556,15 +556,14 @@ Partial Public Class terminal
             intStartValue = 1
 
             ' Text no longer than the separator, or text ending in the separator, is rejected
-            ' before scanning. This means an empty trailing argument such as "a," never parses.
+            ' before scanning, through the Catch below and its notification. This means an empty
+            ' trailing argument such as "a," never parses.
             If Not Len(strCommand_Arguments) <= Len(strIdentifier) Then
                 If Mid(strCommand_Arguments, Len(strCommand_Arguments) - Len(strIdentifier) + 1, Len(strIdentifier)) = strIdentifier Then
-                    Command_Argument_Parser = False
-                    Exit Function
+                    Throw New ArgumentException(strCommand_Arguments)
                 End If
             Else
-                Command_Argument_Parser = False
-                Exit Function
+                Throw New ArgumentException(strCommand_Arguments)
             End If
 
 
