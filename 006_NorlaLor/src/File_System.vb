@@ -121,7 +121,7 @@ Public Class File_System
                 ' record is a folder.
                 If Len(txtRename.Text) > 3 AndAlso Mid(txtRename.Text, Len(txtRename.Text) - 3, 1) = "." Then 'Rename and produce a new name
                     User_File_Archive(intIndex).strFile_Type = Trim_File_Extension(txtRename.Text)
-                    User_File_Archive(intIndex).strFile_Name = Trim_Filename(txtRename.Text) & User_File_Archive(intIndex).strFile_Type
+                    User_File_Archive(intIndex).strFile_Name = Trim_Filename(txtRename.Text)
                 ElseIf User_File_Archive(intIndex).strFile_Type = "[DIR]" Then  'Rename a sub directory
                     Nav.db_User_File_Archive("first", True)
                     strSource = User_File_Archive(intIndex).strFile_Directory & User_File_Archive(intIndex).strFile_Name
