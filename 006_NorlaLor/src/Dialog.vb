@@ -9,6 +9,9 @@ Public Class Dialog
         ' A launch still loading is finished first; a visible form cannot be shown modally.
         Finish_Loader()
         Hide()
+        ' Mono's ShowDialog disables every open form, this one too while it keeps the handle of
+        ' an earlier Show (the loader, the progress bar), so that handle goes first.
+        DestroyHandle()
         Prepare_Panel(strMessage, intSpecific_Line_Count, blnCenter_Text, blnCreate_Yes_No_Buttons, False)
         TopMost = True
         ShowDialog()
