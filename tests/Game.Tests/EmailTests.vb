@@ -1,0 +1,83 @@
+Imports System.Reflection
+Imports NorlaLor
+Imports Xunit
+
+<Collection("Game")>
+Public Class EmailTests
+    Private ReadOnly Game As GameFixture
+
+    Public Sub New(ByVal Fixture As GameFixture)
+        Game = Fixture
+    End Sub
+
+    Private Sub Click(ByVal ctlControl As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctlControl, {EventArgs.Empty})
+    End Sub
+
+    Private Function Wait_For(ByVal Condition As Func(Of Boolean)) As Boolean
+        Dim Until As Date = Now.AddSeconds(10)
+        Do Until Condition() OrElse Now > Until
+            Game.Pump(50)
+        Loop
+        Return Condition()
+    End Function
+
+    Private Function Index_Of(ByVal lstList As ListBox, ByVal strText As String) As Integer
+        For intItem As Integer = 0 To lstList.Items.Count - 1
+            If CStr(lstList.Items(intItem)).Contains(strText) Then Return intItem
+        Next
+        Return -1
+    End Function
+
+    ''' <summary>
+    ''' The message is delivered by its queued event 8 (Ques.Email) when the game clock reaches its
+    ''' delivery time, so this test needs the kernel's queue dispatcher Ques.Check (Kernel.15.vb).
+    ''' </summary>
+    <Fact>
+    Public Sub A_Generated_Email_Is_Listed_After_Its_Delivery_Time_Opens_Saves_Its_Attachment_And_Is_Deleted()
+        Game.Run(Sub()
+                     Assert.True(Generate_New_Email("Line one\nLine two", "Hello There", "friend@ionix.net", 2, True, "map.txt", ".txt", 1, 0, 0, False, "x marks the spot"))
+                     Click(Game.Open_Form(Of mypc_desktop)().picDesktop_Email)
+                     Assert.True(Wait_For(Function() Game.Open_Form(Of email)() IsNot Nothing))
+                     Dim frmEmail As email = Game.Open_Form(Of email)()
+                     Assert.Equal(-1, Index_Of(frmEmail.lstMessages, "Hello There"))
+                     For intMinute As Integer = 1 To 3
+                         Time_Advance()
+                     Next
+                     Assert.NotNull(Game.Open_Form(Of mail_alert)())
+                     Assert.Contains("friend@ionix.net", Game.Open_Form(Of mail_alert)().lblMessage.Text)
+                     frmEmail.btnSynchronize.PerformClick()
+                     Dim intMessage As Integer = Index_Of(frmEmail.lstMessages, "Hello There")
+                     Assert.NotEqual(-1, intMessage)
+                     Assert.StartsWith("friend@ionix.net", CStr(frmEmail.lstMessages.Items(intMessage)))
+                     frmEmail.lstMessages.SelectedIndex = intMessage
+                     Assert.Equal({"Line one", "Line two"}, frmEmail.txtMessage.Lines)
+                     Assert.Equal({"map.txt"}, frmEmail.lstAttachments.Items.Cast(Of String)().ToArray())
+                     frmEmail.btnSave_Attachment.PerformClick()
+                     Dim strSaved As String = Retrieve_OS_Documents_DIR("macross") & "map.txt"
+                     Assert.True(Search.db_User_File_Archive(strSaved, "users", False))
+                     Assert.Equal("x marks the spot", User_File_Archive(idxUser_File_Archive).strFile_Data)
+                     Delete.db_User_File_Archive(idxUser_File_Archive, True, True)
+                     frmEmail.btnDelete.PerformClick()
+                     Assert.Equal(-1, Index_Of(frmEmail.lstMessages, "Hello There"))
+                     Assert.False(Nav.db_User_File_Archive("first", True) AndAlso
+                                  User_File_Archive.Any(Function(f) f.blnActive_Record AndAlso (f.strFile_Name = "map.txt" OrElse f.strFile_Name.EndsWith("Hello There"))))
+                     Switch_Mail_Alert("", False, True)
+                     Close_Email()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_Click_On_The_Mail_Alert_Opens_The_Email_Window_And_Hides_The_Alert()
+        Game.Run(Sub()
+                     Switch_Mail_Alert("You have recieved a new e-mail message from friend@ionix.net", True, False)
+                     Dim frmAlert As mail_alert = Game.Open_Form(Of mail_alert)()
+                     Assert.NotNull(frmAlert)
+                     Click(frmAlert.lblMessage)
+                     Assert.Null(Game.Open_Form(Of mail_alert)())
+                     Assert.False(blnWindow_Mail_Alert_VISIBLE)
+                     Assert.True(Wait_For(Function() Game.Open_Form(Of email)() IsNot Nothing))
+                     Close_Email()
+                 End Sub)
+    End Sub
+End Class
