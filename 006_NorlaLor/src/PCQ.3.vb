@@ -487,6 +487,22 @@ Partial Public Class PCQ
         If Message_Prompt("Would you like to recompile " + Virus_Name.Text + " for " _
         + FormatCurrency(_intRecodeCost_), True, 1, False, True) = System.Windows.Forms.DialogResult.Yes Then
 
+            _strEmail_ = _strEmail_ + "Thank you for purchasing from Viral Tech Inc." + vbCrLf + vbCrLf
+
+            _strEmail_ = _strEmail_ + "This e-mail is an automated confirmation, " +
+                                      "verifying that we have received your recompile order.  " +
+                                      "There is no need to send back your current version since " +
+                                      "we keep backup copies of all of our creations.  "
+
+            _strEmail_ = _strEmail_ + "We will be recompiling your " + Virus_Class.Text + ", " +
+                                       Virus_Name.Text + ", over the next few hours.  "
+
+            _strEmail_ = _strEmail_ + "Based on our current workload and other projects in the progress, " +
+                                      "we are estimating " + Virus_Name.Text + " to be completed at approximately " +
+                                       _strFutureTime_ + vbCrLf + vbCrLf
+
+            _strEmail_ = _strEmail_ + "Thanks, VP"
+
             If Generate_New_Email(_strEmail_, "Recompile Order", "orders@pcq.com", 1, False, "", "", 0, 0, 0, False, "") _
             = True Then
                 '#Deduct Virus Cost
@@ -499,22 +515,6 @@ Partial Public Class PCQ
                 ' Recompiles queue job type 30. The due time is computed once above, so the queue
                 ' and the e-mail text use the same value.
                 Call Add.db_User_QUE(30, _strFutureTime_, Virus_Name.Text, "", "")
-
-                _strEmail_ = _strEmail_ + "Thank you for purchasing from Viral Tech Inc." + vbCrLf + vbCrLf
-
-                _strEmail_ = _strEmail_ + "This e-mail is an automated confirmation, " +
-                                          "verifying that we have received your recompile order.  " +
-                                          "There is no need to send back your current version since " +
-                                          "we keep backup copies of all of our creations.  "
-
-                _strEmail_ = _strEmail_ + "We will be recompiling your " + Virus_Class.Text + ", " +
-                                           Virus_Name.Text + ", over the next few hours.  "
-
-                _strEmail_ = _strEmail_ + "Based on our current workload and other projects in the progress, " +
-                                          "we are estimating " + Virus_Name.Text + " to be completed at approximately " +
-                                           _strFutureTime_ + vbCrLf + vbCrLf
-
-                _strEmail_ = _strEmail_ + "Thanks, VP"
             Else
                 Message_Prompt("Unable to Generate Confirmation E-mail.  Try ordering again.", False, 1, False, True)
                 Exit Sub
