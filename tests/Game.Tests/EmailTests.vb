@@ -41,11 +41,17 @@ Public Class EmailTests
                      Assert.True(Wait_For(Function() Game.Open_Form(Of email)() IsNot Nothing))
                      Dim frmEmail As email = Game.Open_Form(Of email)()
                      Assert.Equal(-1, Index_Of(frmEmail.lstMessages, "Hello There"))
-                     For intMinute As Integer = 1 To 3
+                     Dim Alerts As New List(Of String)
+                     For intMinute As Integer = 1 To 180
                          Time_Advance()
+                         ' The player dismisses each mail alert; while one shows, the next delivery waits an hour.
+                         If Game.Open_Form(Of mail_alert)() IsNot Nothing Then
+                             Alerts.Add(Game.Open_Form(Of mail_alert)().lblMessage.Text)
+                             Click(Game.Open_Form(Of mail_alert)().btnExit)
+                         End If
+                         If Alerts.Any(Function(strAlert) strAlert.Contains("friend@ionix.net")) Then Exit For
                      Next
-                     Assert.NotNull(Game.Open_Form(Of mail_alert)())
-                     Assert.Contains("friend@ionix.net", Game.Open_Form(Of mail_alert)().lblMessage.Text)
+                     Assert.Contains(Alerts, Function(strAlert) strAlert.Contains("friend@ionix.net"))
                      frmEmail.btnSynchronize.PerformClick()
                      Dim intMessage As Integer = Index_Of(frmEmail.lstMessages, "Hello There")
                      Assert.NotEqual(-1, intMessage)
@@ -62,7 +68,6 @@ Public Class EmailTests
                      Assert.Equal(-1, Index_Of(frmEmail.lstMessages, "Hello There"))
                      Assert.False(Nav.db_User_File_Archive("first", True) AndAlso
                                   User_File_Archive.Any(Function(f) f.blnActive_Record AndAlso (f.strFile_Name = "map.txt" OrElse f.strFile_Name.EndsWith("Hello There"))))
-                     Switch_Mail_Alert("", False, True)
                      Close_Email()
                  End Sub)
     End Sub

@@ -121,7 +121,10 @@ Public Class PCQTests
                      Contain("GoneWorm")
                      Close_PCQ()
                      frmPCQ = Open_PCQ()
-                     Dim Select_Virus As Action(Of String) = Sub(strName) frmPCQ.VirusList.SelectedIndex = frmPCQ.VirusList.FindString(strName)
+                     Dim Select_Virus As Action(Of String) = Sub(strName)
+                                                                 frmPCQ.VirusList.ClearSelected()
+                                                                 frmPCQ.VirusList.SelectedIndex = frmPCQ.VirusList.FindString(strName)
+                                                             End Sub
                      ' Recode: a No books nothing, a Yes is charged and queued with a confirmation e-mail.
                      Select_Virus("KeepWorm")
                      Dim intBalance As Integer = User_Data(idxUser_Data).intBalance
