@@ -95,7 +95,7 @@ Public Class GameFixture
                 Return
             End If
             Dim frmDialog As Dialog = TryCast(Modal_Form, Dialog)
-            If frmDialog IsNot Nothing AndAlso frmDialog.DialogResult = DialogResult.None Then
+            If frmDialog IsNot Nothing Then
                 Prompts.Add(frmDialog.lblMessage.Text)
                 Dim Result As DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.Yes)
                 If Not frmDialog.btnYes.Visible Then
