@@ -103,11 +103,10 @@ Partial Module DBControls
             End If
 
 Cont1:      Try
-                ' This counter rises for overwrites too. The actual-record count below only rises
-                ' for a new record and never goes past the array length.
-                intUser_File_Archive_Records += 1
-
+                ' Both counts rise only for a new record, not for an overwrite. The actual-record
+                ' count never goes past the array length.
                 If blnFile_Found = False Then
+                    intUser_File_Archive_Records += 1
                     If intUser_File_Archive_Actual_Records < User_File_Archive.GetLength(0) Then intUser_File_Archive_Actual_Records += 1
                     User_File_Archive(idxUser_File_Archive).blnActive_Record = True
                 End If

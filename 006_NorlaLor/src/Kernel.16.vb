@@ -187,6 +187,9 @@ Partial Module Kernel
     ''' Generate_MCFiles brings in the files of strRelation in that tag's directory.
     ''' </summary>
     Private Function Plant_MCFiles(ByVal strRelation As String, ByVal strTarget_Server_WANIP As String, ByVal strOS As String, ByVal MCFile_Tags As Array) As Boolean
+        ' A server's archive is made when it is first reached. Until then its start marker, which that
+        ' would add, has to be there for the files planted now to be found on it by address.
+        Add.db_User_File_Archive(strTarget_Server_WANIP, "start", "!Archive", " ", 0, 0, 0, "Get Local Date", False, "", True, False, False)
         For X As Short = 0 To 19
             If MCFile_Tags(X) <> "" AndAlso Search.db_User_File_Archive_MCFTags(MCFile_Tags(X), strTarget_Server_WANIP, False, True) = False _
                 AndAlso Search.db_Data_MCFiles_Tags(MCFile_Tags(X), False, True) Then
@@ -289,7 +292,7 @@ Partial Module Kernel
                 If GD.Search.db_User_Companies(Mission.strTarget_Company, False, True, True) Then
                     With GD.User_Companies(GD.idxUser_Companies)
                         .intUser_Relationship -= Mission.intTarget_Trust_Lost
-                        .intAssets -= CShort(.intAssets * Mission.intTarget_Market_Loss / 100)
+                        .intAssets -= CShort(.intAssets / 100 * Mission.intTarget_Market_Loss)
                     End With
                 End If
                 Generate_New_Email(Mission.strEMail_Successfull, Missions.Mission_Completed_Email_Subject(), strSender, 30)
