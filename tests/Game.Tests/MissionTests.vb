@@ -185,11 +185,38 @@ Public Class MissionTests
     ''' mission falls due: it points idxUser_QUE at the entry, runs its handler and drops it.
     ''' </summary>
     Private Shared Sub Evaluate_At_Deadline(ByVal strTitle As String)
-        idxUser_QUE = Queued("4", strTitle)
-        Assert.True(idxUser_QUE >= 0, "no evaluation queued for " & strTitle)
-        QCheck.GetType().GetMethod("Evaluate_Mission", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(QCheck, Nothing)
-        Dim idxEntry As Integer = Queued("4", strTitle)
+        Run_Due("4", "Evaluate_Mission", strTitle)
+    End Sub
+
+    Private Shared Sub Run_Due(ByVal strID As String, ByVal strHandler As String, ByVal strTitle As String)
+        idxUser_QUE = Queued(strID, strTitle)
+        Assert.True(idxUser_QUE >= 0, "no entry " & strID & " queued for " & strTitle)
+        Dim idxEntry As Integer = idxUser_QUE
+        User_QUE(idxEntry).strOpt_Value2 = "due"
+        QCheck.GetType().GetMethod(strHandler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(QCheck, Nothing)
+        idxEntry = Array.FindIndex(User_QUE, Function(q) q.blnActive_Record AndAlso q.strID = strID AndAlso q.strOpt_Value1 = strTitle AndAlso q.strOpt_Value2 = "due")
         If idxEntry >= 0 Then Delete.db_User_QUE(idxEntry)
+    End Sub
+
+    <Fact>
+    Public Sub An_Offer_Left_Untaken_Is_Replaced_And_A_Taken_One_Is_Checked_Hourly()
+        Game.Run(Sub()
+                     Dim Offered As Func(Of Integer) = Function() User_Missions.Count(Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission)
+                     Dim intOffered As Integer = Offered()
+                     Dim strTitle As String = User_Missions.First(Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission).strMission_Title
+                     Run_Due("3", "Inactive_Mission", strTitle)
+                     Assert.True(Find_Mission(strTitle) < 0)
+                     Assert.Equal(intOffered, Offered())
+
+                     ' A taken mission not yet done is checked again an hour later.
+                     Dim idxMission As Short = Array.FindIndex(User_Missions, Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission AndAlso m.blnWhen_MCFiles_Dealt)
+                     strTitle = User_Missions(idxMission).strMission_Title
+                     Assert.True(Take_Mission(idxMission))
+                     Run_Due("36", "Pre_Evaluate_Mission", strTitle)
+                     Assert.True(Find_Mission(strTitle) >= 0)
+                     Assert.True(Queued("36", strTitle) >= 0)
+                     Assert.True(Queued("4", strTitle) >= 0)
+                 End Sub)
     End Sub
 
     <Fact>
