@@ -113,6 +113,9 @@ Partial Public Module DBAdapter
             Dim x As Short
             Dim intTag As Short
             idxCurrent = 0
+            ' The file replaces the whole table: rows left from before would keep tags of the
+            ' missions deleted since, or stay active past the records read.
+            Array.Clear(User_Missions, 0, User_Missions.Length)
             intUser_Missions_Records = 0
             intUser_Missions_Actual_Records = 0
             If Test_Filepath(strUser_Missions_FileName) = False Then
