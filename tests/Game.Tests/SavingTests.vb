@@ -28,6 +28,20 @@ Public Module Player
         Assert.True(blnUser_Logged_In)
     End Sub
 
+    ''' <summary>A key pressed in a form, through its ProcessCmdKey.</summary>
+    Public Sub Press(ByVal frmForm As Form, ByVal keyData As Keys)
+        frmForm.GetType().GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmForm, {New Message, keyData})
+    End Sub
+
+    ''' <summary>Lets the game run until Condition holds (a launch shows its window after Dialog's loader timer).</summary>
+    Public Function Wait_For(ByVal Game As GameFixture, ByVal Condition As Func(Of Boolean)) As Boolean
+        Dim Until As Date = Now.AddSeconds(10)
+        Do Until Condition() OrElse Now > Until
+            Game.Pump(50)
+        Loop
+        Return Condition()
+    End Function
+
 End Module
 
 ''' <summary>
