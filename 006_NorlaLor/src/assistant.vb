@@ -849,6 +849,8 @@ Public Class assistant
             Case "END TUTOR"
                 Positioning.Enabled = False
                 form_mode = "standard"
+                ' The steps not played yet are dropped, so a later tutorial starts from its first.
+                Array.Clear(Flight, 0, Flight.Length)
                 Close_Assistant()
             Case Else
                 Return False
