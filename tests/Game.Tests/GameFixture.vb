@@ -158,6 +158,8 @@ Public Class GameFixture
         When_Shown(Of NewUser)(AddressOf Create_Player)
         Splash_First_Launch()
         Handlers.Clear()
+        ' A freelancer starts without PCQ: the player installs it from its installer (the prompt answered Yes).
+        Launch_Dialog_Program_Installer("pcq", "PCQ")
     End Sub
 
     Public Const Player_Name As String = "Tester", Player_Password As String = "secret"
