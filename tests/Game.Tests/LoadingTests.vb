@@ -108,4 +108,22 @@ Public Class LoadingTests
                  End Sub)
     End Sub
 
+    ''' <summary>With audio installed (the registry value the installer sets, read at start-up) the playlist is read.</summary>
+    <Fact>
+    Public Sub The_Playlist_Gives_Each_Tracks_Name_And_Length()
+        Game.Run(Sub()
+                     Dim blnInstalled As Boolean = blnAudio_Installed, intRecords As Short = intPlaylist_Records, idxRead As Short = idxPlaylist
+                     blnAudio_Installed = True : idxPlaylist = 0 : intPlaylist_Records = 0
+                     Try
+                         Read_Playlist()
+                         Assert.Equal(2, intPlaylist_Records)
+                         Assert.Equal({"Silent Track A", "Silent Track B"}, strSong_Names.Take(2))
+                         Assert.Equal({60S, 90S}, intSong_Length.Take(2).Select(Function(i) CShort(i)))
+                     Finally
+                         blnAudio_Installed = blnInstalled
+                         idxPlaylist = idxRead : intPlaylist_Records = intRecords
+                     End Try
+                 End Sub)
+    End Sub
+
 End Class

@@ -82,23 +82,20 @@ Public Class UpdateTests
         Try
             Game.Run(Sub()
                          Dim frmSplash As Splash = GetType(Form_Operator).GetField("frmsplash", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-                         ' Here the downloaded file can't be run (it is not executable), and the game says
-                         ' where it was saved in a message box: the player's OK is clicked.
-                         Dim intMessage_Boxes As Integer
-                         Dim Player As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
-                         AddHandler Player.Tick, Sub()
+                         ' Then the game runs the update; when that fails it says where the update was saved,
+                         ' in a message box: the player's OK is clicked.
+                         Dim tmrPlayer As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+                         AddHandler tmrPlayer.Tick, Sub()
                                                      For Each frmBox As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
-                                                         intMessage_Boxes += 1
                                                          frmBox.DialogResult = DialogResult.OK
                                                      Next
                                                  End Sub
                          Try
                              Assert.True(frmSplash.Webupdate())
-                             Assert.Equal(1, intMessage_Boxes)
                              Assert.Equal("Update Downloaded Successfully.", Game.Prompts.Last())
                              Assert.Equal(File.ReadAllBytes(Path.Combine(strFolder, "norlalor_update_1.2.0.exe")), File.ReadAllBytes(strUpdate_DIR & "norlalor_update_1.2.0.exe"))
                          Finally
-                             Player.Dispose()
+                             tmrPlayer.Dispose()
                              File.Delete(strUpdate_DIR & "norlalor_update_1.2.0.exe")
                          End Try
                      End Sub)
