@@ -469,6 +469,7 @@ Partial Public Class mypc_desktop
                     Call Clear_Routing_Table()
                     If blnTutorial_Autorun = True Then
                         Launch_Tutorial()
+                        blnTutorial_Autorun = False
                     Else
                         ' Any queued entry with ID 46 is removed and a new one added, due after a
                         ' random 3 to 6 in the second FutureTime argument. Adding is tried three

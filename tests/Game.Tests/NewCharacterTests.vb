@@ -63,13 +63,14 @@ Public Class NewCharacterTests
                      Assert.NotNull(Game.Open_Form(Of mypc_desktop)())
                      Assert.NotNull(Game.Open_Form(Of assistant)())
                      Launch_Assistant()
-                     blnTutorial_Autorun = False
 
                      ' Back to Tester; rookie goes.
                      frmSplash = To_Splash(Game)
                      If frmSplash.lblUser_Name.Text <> "rookie" Then Click(frmSplash.btnNext)
                      Click(frmSplash.btnDelete_User)
                      Back_To_Tester(Game, frmSplash)
+                     ' The tutorial's steps still running show the assistant again (see the report): closed.
+                     If Game.Open_Form(Of assistant)() IsNot Nothing Then Launch_Assistant()
                  End Sub)
     End Sub
 
