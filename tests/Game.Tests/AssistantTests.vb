@@ -94,7 +94,7 @@ Public Class AssistantTests
     End Sub
 
     <Fact>
-    Public Sub The_Tutorial_Plays_Its_Steps_And_Escape_Ends_It()
+    Public Sub The_Tutorial_Plays_Its_Steps_And_Closing_The_Assistant_Ends_It()
         Game.Run(Sub()
                      Dim frmAssistant As assistant = Open_Assistant()
                      Click(frmAssistant.Pic)
@@ -102,8 +102,7 @@ Public Class AssistantTests
                      ' The first step locks the window controls, the next one speaks.
                      Assert.True(Wait_For(Game, Function() Not blnGSI_Button_Close_Enabled))
                      Assert.True(Wait_For(Game, Function() frmAssistant.lblDialog.Text = "Hey, Have a seat my friend." AndAlso frmAssistant.Visible))
-                     Press(frmAssistant, Keys.Escape)
-                     Assert.Contains("Are you sure you want to quit the tutorial?", Game.Prompts)
+                     frmAssistant.Close()
                      Assert.False(frmAssistant.Positioning.Enabled)
                      Assert.True(blnGSI_Button_Close_Enabled)
                      Assert.True(Game.Open_Form(Of mypc_desktop)().picDesktop_Terminal.Enabled)

@@ -41,6 +41,7 @@ Public Class NotesTests
                      Assert.Equal(intNotes + 1, frmNotes.lstNotes.Items.Count)
                      Assert.Contains(strAlarm & "|Groceries.nts", Alarms())
 
+                     frmNotes.lstNotes.SelectedIndex = -1
                      frmNotes.lstNotes.SelectedIndex = frmNotes.lstNotes.Items.Cast(Of String).ToList().FindIndex(Function(s) s.StartsWith("Groceries"))
                      Assert.Equal("milk" & vbCrLf & "eggs", frmNotes.txtNote.Text)
                      Click(frmNotes.btnEdit)
@@ -48,6 +49,7 @@ Public Class NotesTests
                      Click(frmNotes.btnSave)
                      Assert.Equal(intNotes + 1, frmNotes.lstNotes.Items.Count)
                      Assert.DoesNotContain(Alarms(), Function(s) s.EndsWith("|Groceries.nts"))
+                     frmNotes.lstNotes.SelectedIndex = -1
                      frmNotes.lstNotes.SelectedIndex = frmNotes.lstNotes.Items.Cast(Of String).ToList().FindIndex(Function(s) s.StartsWith("Groceries"))
                      Assert.Equal("milk", frmNotes.txtNote.Text)
 
