@@ -230,7 +230,7 @@ Partial Module Kernel
             If GD.Search.db_User_Missions(GD.User_QUE(GD.idxUser_QUE).strOpt_Value1, False, True, True) AndAlso GD.User_Missions(GD.idxUser_Missions).blnTaken_Mission = False Then
                 GD.Delete.db_User_Missions(GD.idxUser_Missions)
             End If
-            For intTry As Short = 1 To 10
+            For intTry As Short = 1 To 100
                 If Generate_Dynamic_Missions("", "") Then Exit For
             Next
             Form_Operator.Refresh_The_Street_Mission_Agents()

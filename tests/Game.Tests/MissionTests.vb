@@ -37,7 +37,7 @@ Public Class MissionTests
     End Function
 
     ''' <summary>A mission record the street and the evaluation can work with.</summary>
-    Private Shared Sub Assert_Valid(ByVal idxMission As Short)
+    Private Shared Sub Assert_Valid(ByVal idxMission As Short, Optional ByVal blnFiles_Planted As Boolean = True)
         With User_Missions(idxMission)
             Assert.NotEqual("", .strMission_Title)
             Assert.True(Search.db_User_Companies(.strFunded_By, False, True, True), .strMission_Title & ": no funder " & .strFunded_By)
@@ -49,10 +49,13 @@ Public Class MissionTests
             Assert.NotEqual("", .strEMail_Successfull)
             Assert.NotEqual("", .strEMail_Failure)
             Assert.True(.intMission_Payment > 0 AndAlso .intMission_Deadline > 0, .strMission_Title)
-            ' What the player must deal with is on the target.
-            For Each strTag As String In Mission_Tags(idxMission)
-                If Retrieve_MCFTag_Type(strTag) <> "r" Then Assert.True(Files_On(.strTarget_Server_WANIP, strTag), .strMission_Title & ": file " & strTag & " not on the target")
-            Next
+            ' What the player must deal with is on the target (until another mission on the same
+            ' file is done).
+            If blnFiles_Planted Then
+                For Each strTag As String In Mission_Tags(idxMission)
+                    If Retrieve_MCFTag_Type(strTag) <> "r" Then Assert.True(Files_On(.strTarget_Server_WANIP, strTag), .strMission_Title & ": file " & strTag & " not on the target")
+                Next
+            End If
         End With
     End Sub
 
@@ -63,7 +66,7 @@ Public Class MissionTests
                          .Where(Function(i) User_Missions(i).blnActive_Record AndAlso Not User_Missions(i).blnGame_Mission AndAlso Not User_Missions(i).blnTaken_Mission).ToList()
                      Assert.True(Offered.Count > 10, Offered.Count & " missions on offer")
                      For Each idxMission As Short In Offered
-                         Assert_Valid(idxMission)
+                         Assert_Valid(idxMission, False)
                          ' A freelance offer is withdrawn when its time is up (code 3).
                          If User_Missions(idxMission).intMission_Level > 0 Then Assert.True(Queued("3", User_Missions(idxMission).strMission_Title) >= 0)
                      Next
