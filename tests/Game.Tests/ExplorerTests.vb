@@ -267,25 +267,19 @@ Public Class ExplorerTests
                          Assert.NotNull(frmTerminal)
                          Assert.Contains("encrypt:c:\documents\secret.txt", frmTerminal.Terminal_IO.Text)
                          Assert.Contains("Initializing Subcrypt...", frmTerminal.Terminal_IO.Text)
-                         For intMinute As Integer = 1 To 600
-                             Time_Advance()
-                         Next
+                         Advance_Until(Function() Search.db_User_File_Archive("c:\documents\secret.txt", "users", False) AndAlso User_File_Archive(idxUser_File_Archive).intEncrypted > 0)
                          Assert.True(Search.db_User_File_Archive("c:\documents\secret.txt", "users", False))
                          Assert.True(User_File_Archive(idxUser_File_Archive).intEncrypted > 0)
                          frmExplorer.Download_User_HD("c:\documents\")
                          Select_Row(frmExplorer, "secret.txt")
                          frmExplorer.btnDecrypt.PerformClick()
                          frmExplorer.btnCompress.PerformClick()
-                         For intMinute As Integer = 1 To 600
-                             Time_Advance()
-                         Next
+                         Advance_Until(Function() Search.db_User_File_Archive("c:\documents\secret.txt", "users", False) AndAlso User_File_Archive(idxUser_File_Archive).intEncrypted = 0 AndAlso User_File_Archive(idxUser_File_Archive).intCompressed > 0)
                          Assert.True(Search.db_User_File_Archive("c:\documents\secret.txt", "users", False))
                          Assert.Equal(0S, User_File_Archive(idxUser_File_Archive).intEncrypted)
                          Assert.True(User_File_Archive(idxUser_File_Archive).intCompressed > 0)
                          frmExplorer.btnDecompress.PerformClick()
-                         For intMinute As Integer = 1 To 600
-                             Time_Advance()
-                         Next
+                         Advance_Until(Function() Search.db_User_File_Archive("c:\documents\secret.txt", "users", False) AndAlso User_File_Archive(idxUser_File_Archive).intCompressed = 0)
                          Assert.True(Search.db_User_File_Archive("c:\documents\secret.txt", "users", False))
                          Assert.Equal(0S, User_File_Archive(idxUser_File_Archive).intCompressed)
                      Finally
@@ -294,5 +288,16 @@ Public Class ExplorerTests
                          frmExplorer.Close()
                      End Try
                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the game clock a minute at a time until Done holds, for at most two game hours: the
+    ''' delayed checksum event that every login queues comes three hours on at the earliest.
+    ''' </summary>
+    Private Sub Advance_Until(ByVal Done As Func(Of Boolean))
+        For intMinute As Integer = 1 To 120
+            Time_Advance()
+            If Done() Then Exit For
+        Next
     End Sub
 End Class
