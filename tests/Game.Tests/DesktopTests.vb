@@ -109,7 +109,7 @@ Public Class DesktopTests
                  End Sub)
     End Sub
 
-    <Fact(Skip:="Mono: a prompt shown after any program launch (the Dialog was shown modelessly as the loader) stays disabled in its modal loop and cannot be answered; passes when run alone")>
+    <Fact>
     Public Sub Shutdown_Saves_And_Boot_Up_Asks_For_The_Password()
         Game.Run(Sub()
                      Dim frmDesktop As mypc_desktop = Desktop()

@@ -74,7 +74,7 @@ Public Class SkinTests
         Return typTarget.GetField(strName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(objTarget)
     End Function
 
-    <Fact(Skip:="Mono: a prompt shown after any program launch (the Dialog was shown modelessly as the loader) stays disabled in its modal loop and cannot be answered; passes when run alone")>
+    <Fact>
     Public Sub Profile_Load_Skin_Loads_A_Chosen_Skin_And_A_Broken_One_Falls_Back_To_The_Default()
         Game.Run(Sub()
                      Dim frmDesktop As mypc_desktop = Game.Open_Form(Of mypc_desktop)()
