@@ -72,7 +72,7 @@ Public Class UpdateTests
     ''' The Update button ends the game after a newer version's download (to run it), so the test
     ''' runs the splash's Webupdate, which the button calls, itself.
     ''' </summary>
-    <Fact(Skip:="Open: the file found in Updates\ after the download is not the served one (under MONO_IOMAP the server's updates folder and the game's Updates folder map to one)")>
+    <Fact>
     Public Sub A_Newer_Version_Is_Downloaded_Into_Updates()
         Dim strFolder As String = Nothing
         Dim objServer As Process = Start_Server("1.2.0" & vbLf & "NorlaLor 1.2.0" & vbLf & "norlalor_update_1.2.0.exe" & vbLf &
