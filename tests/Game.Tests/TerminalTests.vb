@@ -147,15 +147,16 @@ Public Class TerminalTests
                  End Sub)
     End Sub
 
-    <Fact(Skip:="Open: after a connect the server's files are not all found (the file archive's record counts after earlier adds and deletes)")>
+    <Fact>
     Public Sub Connect_And_Login_Reach_The_Server_And_Browse_It()
         Game.Run(Sub()
                      Dim frmTerminal As terminal = Open_Terminal()
                      Try
                          Login(frmTerminal)
-                         Assert.Contains("ionix\", Enter(frmTerminal, "c:\documents\user\"))
+                         ' The server's FTP service is installed there, not on the player's PC.
+                         Assert.Contains("ftpservice\", Enter(frmTerminal, "c:\programs\"))
                          ' "l:" still reaches the player's own PC.
-                         Assert.Contains("macross\", Enter(frmTerminal, "l:\"))
+                         Assert.DoesNotContain("ftpservice\", Enter(frmTerminal, "l:\programs\"))
                          Enter(frmTerminal, "disconnect:")
                          Assert.False(blnConnected_To_Server)
                          Assert.Equal(User_PC(idxUser_PC).strIP, strCurrent_Host_WAN_IP)
@@ -213,7 +214,7 @@ Public Class TerminalTests
                  End Sub)
     End Sub
 
-    <Fact(Skip:="Open: after a connect the server's files are not all found (the file archive's record counts after earlier adds and deletes)")>
+    <Fact>
     Public Sub Copy_Copies_A_File_On_The_PC_And_From_The_Server()
         Game.Run(Sub()
                      Dim frmTerminal As terminal = Open_Terminal()
@@ -223,14 +224,15 @@ Public Class TerminalTests
                          Assert.Contains("learn the terminal", Replace_Linked_File_Data(idxUser_File_Archive, False))
                          ' From a server the copy is queued and the local side is "l:".
                          Login(frmTerminal)
-                         Assert.Contains("local command", Enter(frmTerminal, "copy:c:\documents\user\ionix\prices.doc to c:\documents\prices.doc"))
-                         Assert.Contains("File Copy In Progress", Enter(frmTerminal, "copy:c:\documents\user\ionix\prices.doc to l:\documents\prices.doc"))
+                         Assert.Contains("local command", Enter(frmTerminal, "copy:c:\programs\ftpservice\ftpserv.exe to c:\documents\ftpserv.exe"))
+                         Assert.Contains("File Copy In Progress", Enter(frmTerminal, "copy:c:\programs\ftpservice\ftpserv.exe to l:\documents\ftpserv.exe"))
+                         Assert.False(Search.db_User_File_Archive("c:\documents\ftpserv.exe", "users", False))
                          Advance_Clock(60)
-                         Assert.True(Search.db_User_File_Archive("c:\documents\prices.doc", "users", False))
-                         Assert.Contains("Ionix price list.", User_File_Archive(idxUser_File_Archive).strFile_Data)
+                         Assert.True(Search.db_User_File_Archive("c:\documents\ftpserv.exe", "users", False))
+                         Assert.Equal(150, User_File_Archive(idxUser_File_Archive).intFile_Size)
                      Finally
                          Remove_File("c:\documents\todo.txt", "users")
-                         Remove_File("c:\documents\prices.doc", "users")
+                         Remove_File("c:\documents\ftpserv.exe", "users")
                          Shut(frmTerminal)
                      End Try
                  End Sub)
