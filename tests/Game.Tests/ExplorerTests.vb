@@ -209,7 +209,7 @@ Public Class ExplorerTests
                  End Sub)
     End Sub
 
-    <Fact(Skip:="Under Mono the installer's question (Dialog.Reload_Window_Messenger) shows with its form disabled, so no answer reaches it and the game waits forever")>
+    <Fact>
     Public Sub An_Installer_Puts_The_Programs_Files_On_The_PC()
         Game.Run(Sub()
                      Dim frmExplorer As File_System = Open_Explorer()

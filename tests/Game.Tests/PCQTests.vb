@@ -165,7 +165,7 @@ Public Class PCQTests
     ''' The monitor counts the player's files through Nav.db_User_File_Archive("users"), which finds
     ''' the archive's start marker through Search; when that search fails the scan has no files.
     ''' </summary>
-    <Fact(Skip:="Passes alone; in the full run, after the tests before it, the scan never ends and holds the game's UI thread")>
+    <Fact>
     Public Sub The_Active_Scan_Pauses_The_Clock_Scans_Every_File_And_Resumes_It_When_Closed()
         Game.Run(Sub()
                      Dim frmPCQ As PCQ = Open_PCQ()
