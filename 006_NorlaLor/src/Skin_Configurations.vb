@@ -196,7 +196,7 @@ Public Class GSISkin
     ''' <summary>
     ''' Colours one control. Lists and panels need no style; the others take the caller's code:
     ''' labels 0 normal, 1 highlight, 2 transparent, 3 transparent with highlight text; text boxes
-    ''' 4 normal, 6 locked; buttons 7 child-window button (see GD.Enum_Skins_*).
+    ''' 4 normal, 6 locked; buttons 7 child-window button, 8 non-child button (the taskbar's; see GD.Enum_Skins_*).
     ''' </summary>
     Public Sub Apply(ByVal ctlControl As Control, Optional ByVal intStyle As Integer = 0)
         If TypeOf ctlControl Is ListControl Then
@@ -228,6 +228,9 @@ Public Class GSISkin
                 Case 7
                     ctlControl.BackColor = Child_Buttons.Back
                     ctlControl.ForeColor = Child_Buttons.Fore
+                Case 8
+                    ctlControl.BackColor = Parent_Buttons.Back
+                    ctlControl.ForeColor = Parent_Buttons.Fore
             End Select
         End If
     End Sub

@@ -50,6 +50,8 @@ Public Class SkinTests
         Assert.Equal(Skin.Text.Fore_Locked, txt.ForeColor)
         Skin.Apply(btn, Enum_Skins_Buttons.SquareNormal)
         Assert.Equal(Skin.Child_Buttons.Back, btn.BackColor)
+        Skin.Apply(btn, 8)
+        Assert.Equal(Skin.Parent_Buttons.Back, btn.BackColor)
         Skin.Apply(lst)
         Assert.Equal(Skin.List_Boxes.Back, lst.BackColor)
     End Sub
