@@ -53,7 +53,6 @@ Public Class Dialog
     ''' relation installs, each looked up at the path Generate_Files_From_Preset_Relation gives it.
     ''' </summary>
     Public Sub Reload_Uninstalling_Program(ByVal strProgram_Relations As String, ByVal strApplication_Name As String)
-        Dim strFile_Directory As String
         Reload_Window_Messenger("Would you like to uninstall " & strApplication_Name & "?", True, 1, True)
         If DialogResult <> Windows.Forms.DialogResult.Yes Then Exit Sub
 
@@ -62,16 +61,7 @@ Public Class Dialog
             Do
                 With Data_File_Presets(idxData_File_Presets)
                     If LCase(.strProgram_Relations) = LCase(strProgram_Relations) Then
-                        If Mid(.strFile_Directory, 1, Len("(programs)")) = "(programs)" Then
-                            strFile_Directory = Retrieve_OS_Programs_DIR("macross") & Mid(.strFile_Directory, Len("(programs)") + 2, 50)
-                        ElseIf Mid(.strFile_Directory, 1, Len("(system)")) = "(system)" Then
-                            strFile_Directory = Retrieve_OS_System_DIR("macross") & Mid(.strFile_Directory, Len("(system)") + 2, 50)
-                        ElseIf Mid(.strFile_Directory, 1, Len("(documents)")) = "(documents)" Then
-                            strFile_Directory = Retrieve_OS_Documents_DIR("macross") & Mid(.strFile_Directory, Len("(documents)") + 2, 50)
-                        Else
-                            strFile_Directory = .strFile_Directory
-                        End If
-                        If GD.Search.db_User_File_Archive(strFile_Directory & .strFile_Name, "users", False) Then
+                        If GD.Search.db_User_File_Archive(Return_DIR_Formatting(.strFile_Directory, "macross") & .strFile_Name, "users", False) Then
                             GD.Delete.db_User_File_Archive(idxUser_File_Archive, True, True)
                         End If
                     End If

@@ -190,9 +190,7 @@ Partial Module Kernel
 
       If strData <> "" Then
         'IDENTIFIER LIBRARY: Place new identifiers below
-        strData = strData.Replace("%USER", GD.User_Data(GD.idxUser_Data).strName)
-        strData = strData.Replace("%SOURCE", GD.User_Data(GD.idxUser_Data).strSOURCE_Company)
-        strData = strData.Replace("%RIVAL", GD.User_Data(GD.idxUser_Data).strRIVAL_Company)
+        strData = Remove_GAME_Identifiers(strData)
 
         If GD.HAS_Embedded_Value.HAS_Embedded_Value(strData, "[FORCED_TO_PRISON]", True) = True Then
           GD.Add.db_User_QUE(40, FutureTime(30, 1, 0, False, False), "", "", "")

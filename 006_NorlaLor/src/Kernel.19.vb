@@ -143,23 +143,12 @@ Partial Module Kernel
     ''' </summary>
     Public Function IS_Preset_Derived(ByVal strFile_Path As String, ByVal strOS As String, ByVal strProgram_Relations As String) As Boolean
         Dim idxOrigin As Short = idxData_File_Presets
-        Dim strDirectory As String
         If strProgram_Relations = "" Then strProgram_Relations = strOS
-        strFile_Path = strFile_Path.ToLower
         If Nav.db_Data_File_Presets("first") Then
             Do
                 With Data_File_Presets(idxData_File_Presets)
-                    If .strProgram_Relations.ToLower = strProgram_Relations.ToLower Then
-                        strDirectory = .strFile_Directory.ToLower
-                        If strDirectory.StartsWith("(programs)\") Then
-                            strDirectory = Retrieve_OS_Programs_DIR(strOS) & Mid(strDirectory, Len("(programs)") + 2)
-                        ElseIf strDirectory.StartsWith("(system)\") Then
-                            strDirectory = Retrieve_OS_System_DIR(strOS) & Mid(strDirectory, Len("(system)") + 2)
-                        ElseIf strDirectory.StartsWith("(documents)\") Then
-                            strDirectory = Retrieve_OS_Documents_DIR(strOS) & Mid(strDirectory, Len("(documents)") + 2)
-                        End If
-                        If (strDirectory & .strFile_Name).ToLower = strFile_Path Then IS_Preset_Derived = True
-                    End If
+                    If .strProgram_Relations.ToLower = strProgram_Relations.ToLower _
+                        AndAlso (Return_DIR_Formatting(.strFile_Directory, strOS) & .strFile_Name).ToLower = strFile_Path.ToLower Then IS_Preset_Derived = True
                 End With
             Loop Until IS_Preset_Derived OrElse Not Nav.db_Data_File_Presets("next")
         End If
@@ -227,7 +216,7 @@ Partial Module Kernel
 #Region "Text"
     ''' <summary>
     ''' Shows the tags of mails and documents as the player's name and companies
-    ''' (as Check_Email_For_Identifiers does).
+    ''' (Check_Email_For_Identifiers fills its mails with it).
     ''' </summary>
     Public Function Remove_GAME_Identifiers(ByVal strText As String) As String
         If strText = "" Then Return strText
