@@ -1247,8 +1247,8 @@ Public Module Tools
 
     Public Class Load_Image
         ''' <summary>
-        ''' Image.FromFile keeps the file open until the returned Image is disposed. The caller
-        ''' owns the Image and must dispose it before the file can be moved or overwritten.
+        ''' The file is read whole through a stream (Mono maps a path's backslashes for file access,
+        ''' not for Image.FromFile), so it is not kept open. The caller owns the Image.
         ''' </summary>
         Default Public ReadOnly Property Load(ByVal Complete_File_Path As String) As Image
 

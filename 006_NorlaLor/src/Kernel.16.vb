@@ -258,9 +258,10 @@ Partial Module Kernel
             Dim strTitle As String = GD.User_QUE(GD.idxUser_QUE).strOpt_Value1
             If GD.Search.db_User_Missions(strTitle, False, True, True) Then
                 Dim idxMission As Short = GD.idxUser_Missions
-                If IS_Mission_Failed(idxMission) OrElse IS_Mission_Complete(idxMission) Then
+                Dim blnFailed As Boolean = IS_Mission_Failed(idxMission)
+                If blnFailed OrElse IS_Mission_Complete(idxMission) Then
                     Perge(CStr(4), strTitle)
-                    Mission_Outcome(idxMission, IS_Mission_Failed(idxMission) = False)
+                    Mission_Outcome(idxMission, blnFailed = False)
                 Else
                     GD.Add.db_User_QUE(36, FutureTime(0, 1, 0), strTitle)
                 End If

@@ -180,9 +180,8 @@ Public Class GSISkin
                                                             imgIcon_Terminal, imgIcon_Email, imgIcon_Jukebox, imgIcon_Notes, _
                                                             imgIcon_Finance, imgIcon_PCQ, imgIcon_Logoff, imgIcon_Shutdown}
                 For idxSlot As Integer = 0 To imgSlots.Length - 1
-                    '// Read through a stream: Mono maps the path's backslashes for file access only
-                    imgSlots(idxSlot) = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes( _
-                        IO.Path.Combine(IO.Path.GetDirectoryName(strSkin_SHX), strImages(idxLine)))))
+                    imgSlots(idxSlot) = Load_Image.Load(IO.Path.Combine(IO.Path.GetDirectoryName(strSkin_SHX), strImages(idxLine)))
+                    If imgSlots(idxSlot) Is Nothing Then Return False
                     idxLine += 1
                 Next
             Next
