@@ -188,8 +188,9 @@ Partial Module Kernel
     ''' </summary>
     Private Function Plant_MCFiles(ByVal strRelation As String, ByVal strTarget_Server_WANIP As String, ByVal strOS As String, ByVal MCFile_Tags As Array) As Boolean
         ' A server's archive is made when it is first reached. Until then its start marker, which that
-        ' would add, has to be there for the files planted now to be found on it by address.
-        Add.db_User_File_Archive(strTarget_Server_WANIP, "start", "!Archive", " ", 0, 0, 0, "Get Local Date", False, "", True, False, False)
+        ' would add, has to be there for the files planted now to be found on it by address. It is
+        ' sorted in at once: with no file left to plant, nothing would sort the archive after it.
+        Add.db_User_File_Archive(strTarget_Server_WANIP, "start", "!Archive", " ", 0, 0, 0, "Get Local Date", False, "", True, True, False)
         For X As Short = 0 To 19
             If MCFile_Tags(X) <> "" AndAlso Search.db_User_File_Archive_MCFTags(MCFile_Tags(X), strTarget_Server_WANIP, False, True) = False _
                 AndAlso Search.db_Data_MCFiles_Tags(MCFile_Tags(X), False, True) Then
