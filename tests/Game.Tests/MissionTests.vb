@@ -206,9 +206,11 @@ Public Class MissionTests
         Game.Run(Sub()
                      Dim Offered As Func(Of Integer) = Function() User_Missions.Count(Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission)
                      Dim intOffered As Integer = Offered()
-                     Dim strTitle As String = User_Missions.First(Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission).strMission_Title
+                     Dim Offer As sctUser_Missions = User_Missions.First(Function(m) m.blnActive_Record AndAlso m.intMission_Level > 0 AndAlso Not m.blnTaken_Mission)
+                     Dim strTitle As String = Offer.strMission_Title
                      Run_Due("3", "Inactive_Mission", strTitle)
-                     Assert.True(Find_Mission(strTitle) < 0)
+                     ' The new offer may draw the same target and level, and so the same title, but not the same offer.
+                     Assert.False(User_Missions.Any(Function(m) m.blnActive_Record AndAlso m.strMission_Title = strTitle AndAlso m.strBriefing = Offer.strBriefing AndAlso m.intMission_Payment = Offer.intMission_Payment AndAlso m.intMission_Deadline = Offer.intMission_Deadline))
                      Assert.Equal(intOffered, Offered())
 
                      ' A taken mission not yet done is checked again an hour later.
