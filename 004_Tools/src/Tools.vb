@@ -48,7 +48,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = 0 Then
@@ -103,8 +103,8 @@ Public Module Tools
             Next Counter
 
             ' The last forward swap was at Highest_Pos, so the slots from Highest_Pos + 1
-            ' upward are final. Both following passes stop below them, which shrinks the range
-            ' each round.
+            ' upward are sorted and the downward pass starts below them. Each forward pass
+            ' still runs to the top end, so a blank made by a removed duplicate rides past them.
             Array_Size = Highest_Pos + 1
 
             'if the order must be changed and further sorting is required
@@ -200,7 +200,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = 0 Then
@@ -255,7 +255,7 @@ Public Module Tools
 
             Next Counter
 
-            ' As in the one-array version, the top of the range shrinks to the last forward
+            ' As in the one-array version, the downward pass starts below the last forward
             ' swap.
             Array_Size = Highest_Pos + 1
 
@@ -358,7 +358,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = "" Then
@@ -500,7 +500,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = "" Then
@@ -650,7 +650,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = "" Then
@@ -805,7 +805,7 @@ Public Module Tools
             bool_FirstTime = False
 
             'for all the elements within the desired range
-            For Counter = Lowest_Pos To (Array_Size - 2) Step 1
+            For Counter = Lowest_Pos To (Data_Array.GetLength(0) - 2) Step 1
 
                 'get rid of blank elements
                 If Not Data_Array(Counter + 1) = "" Then

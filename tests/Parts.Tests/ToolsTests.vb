@@ -19,6 +19,20 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub Sorts_put_the_blanks_of_removed_duplicates_at_the_top_end()
+        Dim Numbers As Array = New Integer() {5, 3, 9, 3}
+        Sort_Numbers(Numbers)
+        Assert.Equal(New Integer() {3, 5, 9, 0}, Numbers)
+        Numbers = New Integer() {4, 4, 4, 1, 2}
+        Sort_Numbers(Numbers)
+        Assert.Equal(New Integer() {1, 2, 4, 0, 0}, Numbers)
+        Dim Names As Array = New String() {"zeta", "alpha", "mike", "alpha"}
+        Sort_Strings(Names)
+        Assert.Equal(New String() {"alpha", "mike", "zeta", ""}, Names)
+        Assert.True(Quick_Search(Names, "mike", 3))
+    End Sub
+
+    <Fact>
     Public Sub HAS_Embedded_Value_finds_a_value_inside_a_string()
         Dim HAS_Embedded_Value As New Embedded_Value
         Assert.True(HAS_Embedded_Value("inbox:C:\Programs", "c:"))
