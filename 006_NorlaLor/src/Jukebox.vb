@@ -82,6 +82,9 @@ Public Class Jukebox
         Mode = Mode.ToLower
         If Mode = "play" Then
             Media_Player_Remote("1")
+            ' With nothing selected (Back on the first track) Play takes the first track, as
+            ' Reload_Window selects it.
+            If Playlist.SelectedIndex = -1 Then Playlist.SelectedIndex = 0
         End If
         If Mode = "stop" Then
             Media_Player_Remote("1")

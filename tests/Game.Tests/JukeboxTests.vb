@@ -45,6 +45,13 @@ Public Class JukeboxTests
                      Assert.Equal(strMedia_DIR & "Silent Track B.swf", Movie())
                      Click(frmJukebox.btnBack)
                      Assert.Equal(strMedia_DIR & "Silent Track A.swf", Movie())
+                     ' Back on the first track clears the selection; Play then plays the first track.
+                     Click(frmJukebox.btnBack)
+                     Assert.Equal(-1, frmJukebox.Playlist.SelectedIndex)
+                     Frm_Player_Reset(frmJukebox)
+                     Click(frmJukebox.btnPlay)
+                     Assert.Equal(strMedia_DIR & "Silent Track A.swf", Movie())
+                     Assert.Equal("Silent Track A", frmJukebox.lblSong_Title.Text)
 
                      ' Random: when the track's countdown runs out, a random track plays.
                      frmJukebox.chkRandom.Checked = True

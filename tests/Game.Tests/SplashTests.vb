@@ -112,6 +112,7 @@ Public Class SplashTests
                      ' No browser here: Help shows where its page is.
                      Click(frmSplash.btnHelp)
                      Assert.EndsWith(strHelp_DIR & "index.htm", Game.Prompts.Last())
+                     Assert.True(IO.File.Exists(strHelp_DIR & "index.htm"))
 
                      Back_To_Tester(Game, frmSplash)
                  End Sub)
