@@ -81,9 +81,10 @@ Public Class NewUser : Inherits System.Windows.Forms.Form
 #Region " Window Events "
 
     Private Sub Cancel_Close(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        ' Closing is always cancelled, so this form is only hidden, never closed. Reload resets it
-        ' for reuse.
-        e.Cancel = True
+        ' Closing is cancelled until Create or Cancel sets Result, so the player leaves the form only
+        ' through them. They also set DialogResult: Mono enables the windows that ShowDialog
+        ' disabled only when a modal form closes with a DialogResult.
+        If Result = DialogResult.None Then e.Cancel = True
     End Sub
 
 #End Region
@@ -122,6 +123,7 @@ Public Class NewUser : Inherits System.Windows.Forms.Form
         ' With no saved characters, Cancel does nothing, so the player has to create one.
         If intUser_Data_Records > 0 Then
             Me.Result = System.Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = Result
             Me.Hide()
         Else
             Exit Sub 'If no pre-existing records then you are required to create a new character to proceed.
@@ -199,6 +201,7 @@ Public Class NewUser : Inherits System.Windows.Forms.Form
                 Add.db_User_QUE(40, FutureTime(1, 0, 0, False, False), "", "", "")   'Puts you in restaurant meeting the boss.
             End If
             Me.Result = DialogResult.Yes
+            Me.DialogResult = Result
             Me.Hide()
         Else
             ' If the character cannot be saved, the game shuts down here instead of returning to

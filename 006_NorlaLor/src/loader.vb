@@ -11,6 +11,9 @@ Partial Public Class loader
 
         'Add any initialization after the InitializeComponent() call
         AddHandler txtSerial_Pasted.TextChanged, AddressOf txtSerial_Pasted_TextChanged
+        ' The designers lay the forms out for a 5x13 font (AutoScaleBaseSize). Mono measures its
+        ' stand-in for that font wider and would scale each form's controls when it first shows.
+        Environment.SetEnvironmentVariable("MONO_MWF_SCALING", "disable")
     End Sub
 
 

@@ -64,6 +64,16 @@ Public Class NewCharacterTests
                      Assert.NotNull(Game.Open_Form(Of assistant)())
                      Launch_Assistant()
 
+                     ' After the creation's modal path the splash answers again and boots rookie.
+                     frmSplash = To_Splash(Game)
+                     Assert.True(frmSplash.Enabled)
+                     If frmSplash.lblUser_Name.Text <> "rookie" Then Click(frmSplash.btnNext)
+                     Click(frmSplash.btnBoot_Up)
+                     Game.Open_Form(Of mypc_desktop)().txtUser_Name.Text = "rookie"
+                     Game.Open_Form(Of mypc_desktop)().txtPassword.Text = "pass"
+                     Assert.True(blnUser_Logged_In)
+                     Assert.Equal("rookie", User_Data(idxUser_Data).strName)
+
                      ' Back to Tester; rookie goes.
                      frmSplash = To_Splash(Game)
                      If frmSplash.lblUser_Name.Text <> "rookie" Then Click(frmSplash.btnNext)

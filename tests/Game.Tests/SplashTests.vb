@@ -118,6 +118,17 @@ Public Class SplashTests
                  End Sub)
     End Sub
 
+    <Fact>
+    Public Sub The_Splash_Shown_Again_Keeps_Its_Buttons_Inside_Its_Client_Area()
+        Game.Run(Sub()
+                     Dim frmSplash As Splash = To_Splash(Game)
+                     For Each ctlButton As Control In frmSplash.Controls
+                         If ctlButton.Name.StartsWith("btn") Then Assert.True(frmSplash.ClientRectangle.Contains(ctlButton.Bounds), ctlButton.Name & " lies outside the splash")
+                     Next
+                     Back_To_Tester(Game, frmSplash)
+                 End Sub)
+    End Sub
+
     ' Exit calls End, which would end the test run: it is left to use by hand.
 
 End Class
