@@ -773,8 +773,8 @@ Module Form_Operator
             blnWindow_Downtown_VISIBLE = True
             blnWindow_Downtown_ACTIVE = True
             Prepare_Window("Downtown")
-            frmdowntown.Reload_Window()
             frmdowntown.Show()
+            frmdowntown.Reload_Window()
         End If
         If blnForce_Closed = True Then
             blnWindow_Downtown_VISIBLE = False
@@ -994,8 +994,8 @@ Module Form_Operator
             blnWindow_MYPC_Sidebar_VISIBLE = False
             blnWindow_MYPC_Taskbar_VISIBLE = False
             Prepare_Window("Downtown")
-            frmdowntown.Reload_Window()
             frmdowntown.Show()
+            frmdowntown.Reload_Window()
             frmMYPC_Desktop.Hide()
         End If
     End Sub

@@ -536,6 +536,10 @@ Partial Module Kernel
                             blnUnSubscribe = True
                         End If
                     End If
+                    ' Every file in the player's mailbox directory is deleted once it is read, before
+                    ' the request is acted on (a new subscription sorts the archive), so each request
+                    ' is acted on once.
+                    If User_File_Archive(idxUser_File_Archive).strFile_Directory = User_Data(idxUser_Data).strName & "@daemon.net" Then Delete.db_User_File_Archive(idxUser_File_Archive, True, True)
                     ' The flags are never cleared between files, so a request in an earlier file
                     ' still counts on later files. A request that matches the current state, such
                     ' as subscribing while already subscribed, is ignored.
@@ -551,9 +555,6 @@ Partial Module Kernel
                             blnFound = True
                         End If
                     End If
-                    ' Every file in the player's mailbox directory is deleted after it is read, so
-                    ' each request is acted on once.
-                    If User_File_Archive(idxUser_File_Archive).strFile_Directory = User_Data(idxUser_Data).strName & "@daemon.net" Then Delete.db_User_File_Archive(idxUser_File_Archive, True, True)
                 Loop Until blnFound OrElse Nav.db_User_File_Archive("ipnext", True) = False
             End If
             idxUser_File_Archive = intCurrent_Index

@@ -15,58 +15,60 @@ Partial Module Kernel
         End Structure
 
         ''' <summary>
-        ''' Copies 40 affiliation columns into each user company record. Row idxUser_Companies + 1
-        ''' is read, so record 0 takes row 1, and Aff needs columns 1 to 40 and a row for every
-        ''' record. If "first" finds no record, nothing is copied.
+        ''' Copies 40 affiliation columns into each user company record. Rows are read in the order
+        ''' Load_AFF_Values wrote them, so the player's first company takes row 1, and Aff needs
+        ''' columns 1 to 40 and a row for every record. If "first" finds no record, nothing is copied.
         ''' </summary>
         Private Sub Return_AFF_Values(ByVal Aff As Array)
 
             ' The loop relies on the "first" and "next" calls moving idxUser_Companies to the
             ' current record.
+            Dim jcx As Short = 0
             If Nav.db_User_Companies("first", True) = True Then
                 Do
                     With User_Companies(idxUser_Companies)
-                        .Aff1 = Aff(idxUser_Companies + 1, 1)
-                        .Aff2 = Aff(idxUser_Companies + 1, 2)
-                        .Aff3 = Aff(idxUser_Companies + 1, 3)
-                        .Aff4 = Aff(idxUser_Companies + 1, 4)
-                        .Aff5 = Aff(idxUser_Companies + 1, 5)
-                        .Aff6 = Aff(idxUser_Companies + 1, 6)
-                        .Aff7 = Aff(idxUser_Companies + 1, 7)
-                        .Aff8 = Aff(idxUser_Companies + 1, 8)
-                        .Aff9 = Aff(idxUser_Companies + 1, 9)
-                        .Aff10 = Aff(idxUser_Companies + 1, 10)
-                        .Aff11 = Aff(idxUser_Companies + 1, 11)
-                        .Aff12 = Aff(idxUser_Companies + 1, 12)
-                        .Aff13 = Aff(idxUser_Companies + 1, 13)
-                        .Aff14 = Aff(idxUser_Companies + 1, 14)
-                        .Aff15 = Aff(idxUser_Companies + 1, 15)
-                        .Aff16 = Aff(idxUser_Companies + 1, 16)
-                        .Aff17 = Aff(idxUser_Companies + 1, 17)
-                        .Aff18 = Aff(idxUser_Companies + 1, 18)
-                        .Aff19 = Aff(idxUser_Companies + 1, 19)
-                        .Aff20 = Aff(idxUser_Companies + 1, 20)
-                        .Aff21 = Aff(idxUser_Companies + 1, 21)
-                        .Aff22 = Aff(idxUser_Companies + 1, 22)
-                        .Aff23 = Aff(idxUser_Companies + 1, 23)
-                        .Aff24 = Aff(idxUser_Companies + 1, 24)
-                        .Aff25 = Aff(idxUser_Companies + 1, 25)
-                        .Aff26 = Aff(idxUser_Companies + 1, 26)
-                        .Aff27 = Aff(idxUser_Companies + 1, 27)
-                        .Aff28 = Aff(idxUser_Companies + 1, 28)
-                        .Aff29 = Aff(idxUser_Companies + 1, 29)
-                        .Aff30 = Aff(idxUser_Companies + 1, 30)
-                        .Aff31 = Aff(idxUser_Companies + 1, 31)
-                        .Aff32 = Aff(idxUser_Companies + 1, 32)
-                        .Aff33 = Aff(idxUser_Companies + 1, 33)
-                        .Aff34 = Aff(idxUser_Companies + 1, 34)
-                        .Aff35 = Aff(idxUser_Companies + 1, 35)
-                        .Aff36 = Aff(idxUser_Companies + 1, 36)
-                        .Aff37 = Aff(idxUser_Companies + 1, 37)
-                        .Aff38 = Aff(idxUser_Companies + 1, 38)
-                        .Aff39 = Aff(idxUser_Companies + 1, 39)
-                        .Aff40 = Aff(idxUser_Companies + 1, 40)
+                        .Aff1 = Aff(jcx + 1, 1)
+                        .Aff2 = Aff(jcx + 1, 2)
+                        .Aff3 = Aff(jcx + 1, 3)
+                        .Aff4 = Aff(jcx + 1, 4)
+                        .Aff5 = Aff(jcx + 1, 5)
+                        .Aff6 = Aff(jcx + 1, 6)
+                        .Aff7 = Aff(jcx + 1, 7)
+                        .Aff8 = Aff(jcx + 1, 8)
+                        .Aff9 = Aff(jcx + 1, 9)
+                        .Aff10 = Aff(jcx + 1, 10)
+                        .Aff11 = Aff(jcx + 1, 11)
+                        .Aff12 = Aff(jcx + 1, 12)
+                        .Aff13 = Aff(jcx + 1, 13)
+                        .Aff14 = Aff(jcx + 1, 14)
+                        .Aff15 = Aff(jcx + 1, 15)
+                        .Aff16 = Aff(jcx + 1, 16)
+                        .Aff17 = Aff(jcx + 1, 17)
+                        .Aff18 = Aff(jcx + 1, 18)
+                        .Aff19 = Aff(jcx + 1, 19)
+                        .Aff20 = Aff(jcx + 1, 20)
+                        .Aff21 = Aff(jcx + 1, 21)
+                        .Aff22 = Aff(jcx + 1, 22)
+                        .Aff23 = Aff(jcx + 1, 23)
+                        .Aff24 = Aff(jcx + 1, 24)
+                        .Aff25 = Aff(jcx + 1, 25)
+                        .Aff26 = Aff(jcx + 1, 26)
+                        .Aff27 = Aff(jcx + 1, 27)
+                        .Aff28 = Aff(jcx + 1, 28)
+                        .Aff29 = Aff(jcx + 1, 29)
+                        .Aff30 = Aff(jcx + 1, 30)
+                        .Aff31 = Aff(jcx + 1, 31)
+                        .Aff32 = Aff(jcx + 1, 32)
+                        .Aff33 = Aff(jcx + 1, 33)
+                        .Aff34 = Aff(jcx + 1, 34)
+                        .Aff35 = Aff(jcx + 1, 35)
+                        .Aff36 = Aff(jcx + 1, 36)
+                        .Aff37 = Aff(jcx + 1, 37)
+                        .Aff38 = Aff(jcx + 1, 38)
+                        .Aff39 = Aff(jcx + 1, 39)
+                        .Aff40 = Aff(jcx + 1, 40)
                     End With
+                    jcx += 1
                 Loop Until Nav.db_User_Companies("next", True) = False
             End If
 

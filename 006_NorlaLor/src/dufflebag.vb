@@ -33,8 +33,6 @@ Public Class dufflebag
 
             If Message_Prompt("Are you sure you want to remove your Phreakbox Commander?", True, 1, False, True) = MsgBoxResult.Yes Then
                 User_Data(idxUser_Data).intPhreakboxPorts = 0
-                Delete.db_User_Hardware(CShort(lngIndex))
-                Download_User_Hardware()
             Else
                 ' Declining leaves the Phreakbox and its ports untouched.
                 Exit Sub

@@ -24,6 +24,9 @@ Partial Class email
     Friend WithEvents btnSynchronize As System.Windows.Forms.Button
     Friend WithEvents btnSave_Attachment As System.Windows.Forms.Button
     Friend WithEvents btnDelete As System.Windows.Forms.Button
+    Friend WithEvents btnReply As System.Windows.Forms.Button
+    Friend WithEvents btnSend As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents Mail_Container As System.Windows.Forms.Panel
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -40,6 +43,9 @@ Partial Class email
         Me.btnSynchronize = New System.Windows.Forms.Button
         Me.btnSave_Attachment = New System.Windows.Forms.Button
         Me.btnDelete = New System.Windows.Forms.Button
+        Me.btnReply = New System.Windows.Forms.Button
+        Me.btnSend = New System.Windows.Forms.Button
+        Me.btnCancel = New System.Windows.Forms.Button
         Me.Mail_Container = New System.Windows.Forms.Panel
         Me.Mail_Container.SuspendLayout()
         Me.SuspendLayout()
@@ -141,6 +147,42 @@ Partial Class email
         Me.btnDelete.Text = "Delete E-Mail"
         Me.btnDelete.UseVisualStyleBackColor = False
         '
+        'btnReply
+        '
+        Me.btnReply.BackColor = System.Drawing.Color.Transparent
+        Me.btnReply.Enabled = False
+        Me.btnReply.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnReply.Location = New System.Drawing.Point(8, 296)
+        Me.btnReply.Name = "btnReply"
+        Me.btnReply.Size = New System.Drawing.Size(112, 24)
+        Me.btnReply.TabIndex = 6
+        Me.btnReply.Text = "Reply"
+        Me.btnReply.UseVisualStyleBackColor = False
+        '
+        'btnSend
+        '
+        Me.btnSend.BackColor = System.Drawing.Color.Transparent
+        Me.btnSend.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnSend.Location = New System.Drawing.Point(8, 344)
+        Me.btnSend.Name = "btnSend"
+        Me.btnSend.Size = New System.Drawing.Size(112, 24)
+        Me.btnSend.TabIndex = 7
+        Me.btnSend.Text = "Send"
+        Me.btnSend.UseVisualStyleBackColor = False
+        Me.btnSend.Visible = False
+        '
+        'btnCancel
+        '
+        Me.btnCancel.BackColor = System.Drawing.Color.Transparent
+        Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnCancel.Location = New System.Drawing.Point(8, 368)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(112, 24)
+        Me.btnCancel.TabIndex = 8
+        Me.btnCancel.Text = "Cancel"
+        Me.btnCancel.UseVisualStyleBackColor = False
+        Me.btnCancel.Visible = False
+        '
         'lblAttachments
         '
         Me.lblAttachments.BackColor = System.Drawing.Color.Transparent
@@ -173,6 +215,9 @@ Partial Class email
         Me.Mail_Container.Controls.Add(Me.lstAttachments)
         Me.Mail_Container.Controls.Add(Me.btnSave_Attachment)
         Me.Mail_Container.Controls.Add(Me.btnDelete)
+        Me.Mail_Container.Controls.Add(Me.btnReply)
+        Me.Mail_Container.Controls.Add(Me.btnSend)
+        Me.Mail_Container.Controls.Add(Me.btnCancel)
         Me.Mail_Container.Controls.Add(Me.lstMessages)
         Me.Mail_Container.Controls.Add(Me.txtMessage)
         Me.Mail_Container.ForeColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))

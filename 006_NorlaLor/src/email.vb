@@ -26,9 +26,10 @@ Public Class email
 
         Apply_Skin()
 
-        txtMessage.Clear()
+        Show_Reply(False)
         lstAttachments.Items.Clear()
         btnDelete.Enabled = False
+        btnReply.Enabled = False
         btnSave_Attachment.Enabled = False
 
     End Sub
@@ -44,9 +45,10 @@ Public Class email
 
         lstMessages.Items.Clear()
         strMessage_Keys.Clear()
-        txtMessage.Clear()
+        Show_Reply(False)
         lstAttachments.Items.Clear()
         btnDelete.Enabled = False
+        btnReply.Enabled = False
         btnSave_Attachment.Enabled = False
 
         If GD.Nav.db_User_File_Archive("first", True) Then
@@ -91,6 +93,7 @@ Public Class email
                 txtMessage.Text = Multiline_Converter(User_File_Archive(idxUser_File_Archive).strFile_Data, False, False)
                 Download_Attachments()
                 btnDelete.Enabled = True
+                btnReply.Enabled = True
             End If
         End If
 
@@ -140,9 +143,44 @@ Public Class email
 
     End Sub
 
+    Private Sub btnReply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReply.Click
+        If lstMessages.SelectedIndex < 0 Then Exit Sub
+        Show_Reply(True)
+        txtMessage.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Files the reply in the player's mailbox on the Solid Software server, a mail file named by
+    ''' its subject, where the subscription poll reads it (Kernel.10.vb, Subscription).
+    ''' </summary>
+    Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+        Dim strReply As String = Multiline_Converter(txtMessage.Text, True, False)
+        GD.Add.db_User_File_Archive(Constant_Configurations.strSS_WAN_IP, "Re: " & Mid(strMessage_Name, 4), User_Data(idxUser_Data).strName & "@daemon.net", strEmail_File_Extension, Len(strReply), 0, 0, "Get Local Date", False, strReply, True, True, True)
+        Download_Folder_Messages()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Download_Folder_Messages()
+    End Sub
+
     '-----------------------
     '-----------------------
     '-----------------------
+
+    ''' <summary>
+    ''' Turns the message area into the reply being written (True), with Send and Cancel, or back
+    ''' into the reader of the inbox (False). It starts empty either way.
+    ''' </summary>
+    Private Sub Show_Reply(ByVal blnWriting As Boolean)
+
+        txtMessage.Clear()
+        txtMessage.ReadOnly = Not blnWriting
+        lstMessages.Enabled = Not blnWriting
+        btnReply.Visible = Not blnWriting
+        btnSend.Visible = blnWriting
+        btnCancel.Visible = blnWriting
+
+    End Sub
 
     ''' <summary>
     ''' Lists the attachments of the open message: the files on the player's PC whose directory is
@@ -186,6 +224,9 @@ Public Class email
         Call GD.Skins.Apply(btnSynchronize, 7)
         Call GD.Skins.Apply(btnSave_Attachment, 7)
         Call GD.Skins.Apply(btnDelete, 7)
+        Call GD.Skins.Apply(btnReply, 7)
+        Call GD.Skins.Apply(btnSend, 7)
+        Call GD.Skins.Apply(btnCancel, 7)
 
     End Sub
 

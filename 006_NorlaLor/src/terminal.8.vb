@@ -91,8 +91,9 @@ Partial Public Class terminal
                         Add.db_User_QUE(0, FutureTime(1, 0, 0, False, False), "Destination Host " & strArgument1 & " Unreachable.", "Error", "")
                     ElseIf Not IS_Running_Port(strArgument1, strArgument2) Then
                         Add.db_User_QUE(0, FutureTime(1, 0, 0, False, False), "Port " & strArgument2 & " is not running on " & strArgument1, "Error", "")
-                    ElseIf Not IS_Open_Port(idxUser_Servers, strArgument2) And Retrieve_Port_Type(strArgument2) <> "File Upload" Then
-                        ' File Upload ports are always open; any other port must have been opened.
+                    ElseIf Not IS_Open_Port(idxUser_Servers, strArgument2) And Retrieve_Port_Type(strArgument2) <> "File Upload" And Not Is_SS_Subscriber_Login(strArgument1) Then
+                        ' File Upload ports are always open, and so is Solid Software's server to its
+                        ' subscribers; any other port must have been opened.
                         Add.db_User_QUE(0, FutureTime(1, 0, 0, False, False), "Connection refused, port " & strArgument2 & " is closed.", "Error", "")
                     Else
                         ' idxUser_Servers is on the server since IS_Active_IP_Address. The login
@@ -105,6 +106,8 @@ Partial Public Class terminal
                         strRequired_WAN_Login_Pass = Retrieve_Server_Login_Password(idxUser_Servers)
                         blnAwaiting_WAN_Login_Name = True
                         blnAwaiting_WAN_Login_Pass = True
+                        ' A Solid Software subscriber logs in by the name its notice gives, with no password.
+                        If Is_SS_Subscriber_Login(strArgument1) Then strRequired_WAN_Login_Name = Retrieve_SS_Login_Username() : blnAwaiting_WAN_Login_Pass = False
 
                         ' Behind a firewall the files stay shut until CMD_LAN_Login is given this
                         ' pair, which only a key sniffer reveals.
@@ -126,6 +129,13 @@ Partial Public Class terminal
             Disconnected_MSG()
         End If
     End Sub
+
+    ''' <summary>
+    ''' True when the player holds a Solid Software subscription and connects to its server.
+    ''' </summary>
+    Private Function Is_SS_Subscriber_Login(ByVal strIP As String) As Boolean
+        Return strIP = Constant_Configurations.strSS_WAN_IP AndAlso Retrieve_SS_Subscription_Status()
+    End Function
 
     ' Run [SCRIPT_PATH]:[IP_ADDRESS]
     Private Sub CMD_Run()

@@ -72,6 +72,51 @@ Public Class EmailTests
                  End Sub)
     End Sub
 
+    ''' <summary>Replies to the newest mail with this subject, as the player types and sends it.</summary>
+    Private Sub Reply(ByVal frmEmail As email, ByVal strSubject As String, ByVal strText As String)
+        frmEmail.btnSynchronize.PerformClick()
+        frmEmail.lstMessages.SelectedIndex = Index_Of(frmEmail.lstMessages, strSubject)
+        Click(frmEmail.btnReply)
+        Assert.True(frmEmail.btnSend.Visible)
+        frmEmail.txtMessage.Text = strText
+        Click(frmEmail.btnSend)
+        Assert.True(frmEmail.btnReply.Visible)
+    End Sub
+
+    ''' <summary>Runs the queue's code 2 poll of the Solid Software mailbox now.</summary>
+    Private Sub Poll_Subscription()
+        Add.db_User_QUE("2", LocalTime("td"))
+        QCheck.Check()
+    End Sub
+
+    <Fact>
+    Public Sub A_Reply_To_The_Solid_Software_Offer_Subscribes_And_A_Later_Reply_Unsubscribes()
+        Game.Run(Sub()
+                     Offer_SS_Subscription()
+                     Click(Game.Open_Form(Of mypc_desktop)().picDesktop_Email)
+                     Assert.True(Wait_For(Function() Game.Open_Form(Of email)() IsNot Nothing))
+                     Dim frmEmail As email = Game.Open_Form(Of email)()
+                     For intMinute As Integer = 1 To 60
+                         Time_Advance()
+                         If Game.Open_Form(Of mail_alert)() IsNot Nothing Then Click(Game.Open_Form(Of mail_alert)().btnExit)
+                         frmEmail.btnSynchronize.PerformClick()
+                         If Index_Of(frmEmail.lstMessages, "Solid Software Offer") >= 0 Then Exit For
+                     Next
+                     Reply(frmEmail, "Solid Software Offer", "i would like to subscribe")
+                     Dim strMailbox As String = User_Data(idxUser_Data).strName & "@daemon.net"
+                     Assert.True(Search.db_User_File_Archive(strMailbox & "Re: Solid Software Offer", Constant_Configurations.strSS_WAN_IP, False))
+                     Poll_Subscription()
+                     Assert.True(Retrieve_SS_Subscription_Status())
+                     Assert.Equal(strMailbox, Retrieve_SS_Login_Username())
+                     Assert.False(Search.db_User_File_Archive(strMailbox & "Re: Solid Software Offer", Constant_Configurations.strSS_WAN_IP, False))
+                     Assert.Contains(User_File_Archive, Function(f) f.blnActive_Record AndAlso f.strIP_Address = Constant_Configurations.strSS_WAN_IP AndAlso f.strFile_Type = ".exe")
+                     Reply(frmEmail, "Solid Software Offer", "unsubscribe")
+                     Poll_Subscription()
+                     Assert.False(Retrieve_SS_Subscription_Status())
+                     Close_Email()
+                 End Sub)
+    End Sub
+
     <Fact>
     Public Sub A_Click_On_The_Mail_Alert_Opens_The_Email_Window_And_Hides_The_Alert()
         Game.Run(Sub()

@@ -57,16 +57,48 @@ Public Class QueueTests
     Public Sub Dispatcher_Fires_Due_Entries_Once_And_Leaves_Later_Ones()
         Game.Run(Sub()
                      Dim Before = Queue_Snapshot()
-                     Add.db_User_QUE("38", LocalTime("td"), "Queue Test Due", "All", "due")
-                     Add.db_User_QUE("38", FutureTime(5, 0, 0, False, False), "Queue Test Later", "All", "later")
+                     Add.db_User_QUE("38", LocalTime("td"), "Queue Test Due~>All", "due")
+                     Add.db_User_QUE("38", FutureTime(5, 0, 0, False, False), "Queue Test Later~>All", "later")
                      QCheck.Check()
                      QCheck.Check()
                      Assert.Equal(1, News_Count("Queue Test Due"))
                      Assert.Equal(0, News_Count("Queue Test Due Later"))
                      Dim Pending = Entries("38")
                      Assert.Equal(1, Pending.Count)
-                     Assert.Equal("Queue Test Later", Pending(0).strOpt_Value1)
+                     Assert.Equal("Queue Test Later~>All", Pending(0).strOpt_Value1)
                      Remove_New_Entries(Before)
+                 End Sub)
+    End Sub
+
+    ''' <summary>The player's companies' affiliations, row by row (Aff1 to Aff40).</summary>
+    Private Function Affiliations() As List(Of Short())
+        Dim Rows As New List(Of Short())
+        If Nav.db_User_Companies("first", True) Then
+            Do
+                Dim Company As Object = User_Companies(idxUser_Companies)
+                Rows.Add(Enumerable.Range(1, 40).Select(Function(n) CShort(CallByName(Company, "Aff" & n, CallType.Get))).ToArray())
+            Loop While Nav.db_User_Companies("next", True)
+        End If
+        Return Rows
+    End Function
+
+    <Fact>
+    Public Sub Affiliation_Scramble_Shifts_Each_Pair_By_At_Most_One_And_Queues_Itself_Again()
+        Game.Run(Sub()
+                     Dim Old_Rows = Affiliations()
+                     For idx As Integer = 0 To intUser_QUE_Actual_Records - 1
+                         If User_QUE(idx).blnActive_Record AndAlso User_QUE(idx).strID = "33" Then Delete.db_User_QUE(idx)
+                     Next
+                     Add.db_User_QUE("33", LocalTime("td"))
+                     QCheck.Check()
+                     Dim New_Rows = Affiliations()
+                     Assert.Equal(Old_Rows.Count, New_Rows.Count)
+                     Dim Shifts = Old_Rows.Zip(New_Rows, Function(o, n) o.Zip(n, Function(a, b) b - a)).SelectMany(Function(r) r).ToList()
+                     Assert.All(Shifts, Sub(intShift) Assert.InRange(intShift, -1, 1))
+                     Assert.Contains(Shifts, Function(intShift) intShift <> 0)
+                     Dim Pending = Entries("33")
+                     Assert.Equal(1, Pending.Count)
+                     Assert.Equal(FutureTime(0, 2, 1, False, False), Pending(0).strTime_Date)
                  End Sub)
     End Sub
 

@@ -87,7 +87,11 @@ Public Class StreetTests
     <Fact>
     Public Sub Newspaper_Lists_The_Local_News_And_Reads_A_Story()
         Game.Run(Sub()
-                     Add.db_User_News("Street test headline", User_Data(idxUser_Data).strLocation, "Street test story", 0)
+                     ' A delayed story waits in the queue (code 38) until the clock reaches it.
+                     Add.db_User_News("Street test headline", User_Data(idxUser_Data).strLocation, "Street test story", 3)
+                     For intMinute As Integer = 1 To 4
+                         Time_Advance()
+                     Next
                      Dim frmDesktop As mypc_desktop = Log_Off()
                      Dim strTitle As String = "", strStory As String = ""
                      Game.When_Shown(Of newspaper)(Sub(f)
@@ -106,15 +110,29 @@ Public Class StreetTests
     End Sub
 
     <Fact>
-    Public Sub Dufflebag_Lists_The_Hardware_Carried()
+    Public Sub Dufflebag_Lists_The_Hardware_Carried_And_Removes_A_Hub()
         Game.Run(Sub()
+                     Assert.True(Add.db_User_Hardware("Phreakbox 3 Port Hub", False, 0, 0, 0, 2))
+                     Assert.True(Add.db_User_Hardware("Viper 9mm", False, 15, 2, 1, 2))
+                     User_Data(idxUser_Data).intPhreakboxPorts = 3
                      Dim frmDesktop As mypc_desktop = Log_Off()
                      Raise(frmDesktop.btnDuffle_Bag, "Click")
                      Dim frmBag As dufflebag = Game.Open_Form(Of dufflebag)()
                      Assert.NotNull(frmBag)
+                     Dim Items = Function() frmBag.lstHardware.Items.Cast(Of String).ToList()
                      ' The notebook is carried in the bag.
-                     Assert.Contains(frmBag.lstHardware.Items.Cast(Of String), Function(s) s.StartsWith(User_PC(idxUser_PC).strNotebook_Model))
+                     Assert.Contains(Items(), Function(s) s.StartsWith(User_PC(idxUser_PC).strNotebook_Model))
                      Assert.StartsWith("Duffle Bag Room : ", frmBag.lblDufflebag_Room.Text)
+                     ' Remove Item on the hub, answered Yes: only the hub goes, and its ports with it.
+                     frmBag.lstHardware.SelectedIndex = Items().FindIndex(Function(s) s.StartsWith("Phreakbox"))
+                     Game.Answer(DialogResult.Yes)
+                     frmBag.btnRemove_Item.PerformClick()
+                     Assert.DoesNotContain(Items(), Function(s) s.StartsWith("Phreakbox"))
+                     Assert.Contains(Items(), Function(s) s.StartsWith(User_PC(idxUser_PC).strNotebook_Model))
+                     Assert.Contains(Items(), Function(s) s.StartsWith("Viper 9mm"))
+                     Assert.Equal(0, CInt(User_Data(idxUser_Data).intPhreakboxPorts))
+                     frmBag.lstHardware.SelectedIndex = Items().FindIndex(Function(s) s.StartsWith("Viper 9mm"))
+                     frmBag.btnRemove_Item.PerformClick()
                      Raise(frmBag.btnExit, "Click")
                      Assert.False(frmBag.Visible)
                      Log_Back_In()
@@ -176,6 +194,12 @@ Public Class StreetTests
                      Assert.NotNull(frmDowntown)
                      Assert.True(frmDowntown.lstBuildings.Items.Count > 0)
                      Assert.Equal(Data_Buildings(idxData_Buildings).strName, frmDowntown.txtBuildingName.Text)
+                     ' The first profile already counts the people in at this hour.
+                     Dim Shares As Object() = GetType(downtown).GetField("decPopulationShifts", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmDowntown)
+                     Dim intHour As Integer = User_Data(idxUser_Data).intTimeHour + If(User_Data(idxUser_Data).strTimeAMPM = "PM", 12, 0)
+                     Dim intEmployees As Integer = CInt(Data_Buildings(idxData_Buildings).intEmployees * Shares(intHour))
+                     Assert.True(intEmployees > 0)
+                     Assert.Equal(CStr(intEmployees), frmDowntown.txtBuildingActiveEmployees.Text)
                      blnSecurity_Alerted = False
                      frmDowntown.btnInfiltrate.PerformClick()
                      Assert.True(blnBuilding_Infiltrated)

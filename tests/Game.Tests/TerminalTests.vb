@@ -193,6 +193,28 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub A_Solid_Software_Subscriber_Logs_In_By_The_Name_Its_Notice_Gives()
+        Game.Run(Sub()
+                     Dim frmTerminal As terminal = Open_Terminal()
+                     Dim strSS_IP As String = Constant_Configurations.strSS_WAN_IP
+                     Try
+                         ' Unsubscribed, its FTP port 21 is closed like any other.
+                         Enter(frmTerminal, "connect:" & strSS_IP & ":21")
+                         Assert.False(blnAwaiting_WAN_Login_Name)
+                         Create_SS_Subscription()
+                         Enter(frmTerminal, "connect:" & strSS_IP & ":21")
+                         Assert.True(blnAwaiting_WAN_Login_Name)
+                         Enter(frmTerminal, Retrieve_SS_Login_Username())
+                         Assert.True(blnConnected_To_Server)
+                         Assert.Equal(strSS_IP, strCurrent_Host_WAN_IP)
+                     Finally
+                         Remove_SS_Subscription()
+                         Shut(frmTerminal)
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Run_Unlocks_The_Scripts_Port_On_The_Server()
         Game.Run(Sub()
                      Dim frmTerminal As terminal = Open_Terminal()
