@@ -375,7 +375,10 @@ Partial Module Kernel
                 Case sctQUE_Identifiers.Refresh_Server_WANIP : Release_NonStatic_IP_Address(strValue1)
                 Case sctQUE_Identifiers.Virus_Breakout : Breakout()
                 Case sctQUE_Identifiers.Loose_Virus : Loose_Virus(strValue1)
-                Case sctQUE_Identifiers.News_Broadcast : Add.db_User_News(Split(strValue1, "~>")(0), Split(strValue1, "~>")(1), strValue2)
+                Case sctQUE_Identifiers.News_Broadcast
+                    ' Add.db_User_News queues topic and paper joined by "~>", and the story second.
+                    Dim strTopic_Paper() As String = Split(strValue1, "~>")
+                    Add.db_User_News(strTopic_Paper(0), strTopic_Paper(1), strValue2)
                 Case sctQUE_Identifiers.Force_User_To_Prison : Form_Operator.Launch_FBI_Arrest()
                 Case sctQUE_Identifiers.User_IS_Being_Killed
                     Form_Operator.Launch_Arrest("During the night somebody broke into your apartment.  You were found dead the next morning.", 0)

@@ -112,6 +112,10 @@ Public Class StreetTests
     <Fact>
     Public Sub Dufflebag_Lists_The_Hardware_Carried_And_Removes_A_Hub()
         Game.Run(Sub()
+                     ' A hub bought by another test would stay listed after this one goes.
+                     For idx As Short = 0 To CShort(intUser_Hardware_Actual_Records - 1)
+                         If User_Hardware(idx).blnActive_Record AndAlso User_Hardware(idx).strName.StartsWith("Phreakbox") Then Delete.db_User_Hardware(idx)
+                     Next
                      Assert.True(Add.db_User_Hardware("Phreakbox 3 Port Hub", False, 0, 0, 0, 2))
                      Assert.True(Add.db_User_Hardware("Viper 9mm", False, 15, 2, 1, 2))
                      User_Data(idxUser_Data).intPhreakboxPorts = 3
