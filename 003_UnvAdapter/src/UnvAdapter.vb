@@ -100,6 +100,7 @@ Public Class UnvAdapter
             'Read header.
             If Not Reader.ReadLine() = FILE_ID Then
                 'The database lacks proper headers.
+                Reader.Close()
                 Return False
             End If
 
@@ -114,10 +115,12 @@ Public Class UnvAdapter
 
             'Parse header.
             If Parse_to_Array(DB_Type_Header, Header_Array, "=") = False Then
+                Reader.Close()
                 Return False
             End If
 
             If Header_Array(1) = "" Or Header_Array(2) = "" Then
+                Reader.Close()
                 Return False
             End If
 
@@ -130,9 +133,11 @@ Public Class UnvAdapter
                         Encryption_Enabled = True
                         Encryption_Recursions = CShort(CInt(Header_Array(2)))
                     Else
+                        Reader.Close()
                         Return False
                     End If
                 Else
+                    Reader.Close()
                     Return False
                 End If
             Else
@@ -142,6 +147,7 @@ Public Class UnvAdapter
             End If
 
         Catch
+            If Reader IsNot Nothing Then Reader.Close()
             Return False
         End Try
 
@@ -217,9 +223,10 @@ Success:
     End Function
 
     Private Function Read_From_Buffer(ByRef Items As System.Array) As Boolean
-        Dim X As Short
-        ' 251 slots: the record being returned plus up to 250 buffered ones.
-        Dim Item_Array(250) As String
+        Dim X As Integer
+        Dim intLast As Integer
+        ' One slot per character plus one, enough for every record the buffer can hold.
+        Dim Item_Array(Len(Read_Buffer)) As String
         Dim blnEndOfFile As Boolean
 
         X = 1
@@ -248,8 +255,12 @@ Success:
         Read_Buffer = ""
 
         ' Everything after the first record is put back into Read_Buffer for later calls.
-        ' Rebuilding stops at the first empty entry.
-        While Item_Array(X) <> ""
+        ' Empty entries are kept up to the last non-empty one.
+        intLast = Item_Array.Length - 1
+        While intLast > 0 AndAlso Item_Array(intLast) = ""
+            intLast -= 1
+        End While
+        While X <= intLast
             Read_Buffer += Item_Array(X) & RECORD_DELIMITER
             X += 1
         End While
@@ -305,9 +316,9 @@ Success:
         End If
         If blnRead_Active Then
             Reader.Close()
+            blnRead_Active = False
             Encryption_Enabled = Encryption_Enabled_Backup
             Encryption_Recursions = Encryption_Recursion_Backup
-            blnRead_Active = False
             Closed = True
         End If
     End Sub
@@ -389,8 +400,7 @@ Success:
                     intOut_Item += 1
                     blnFound = False
                     blnWasIdentifier = False
-                    ' A run of delimiters skips one output slot per extra delimiter without
-                    ' writing it, so those slots keep whatever they already held.
+                    ' A run of delimiters gives one empty output slot per extra delimiter.
                     While blnFound = False And intSerach_Index < Len(Incoming_Data) - lngIdentifier_Length + 1
                         blnWasIdentifier = True
                         If strIdentifier <> Mid$(Incoming_Data, intSerach_Index + lngIdentifier_Length, lngIdentifier_Length) Then
@@ -401,6 +411,7 @@ Success:
                         Else
                             intSerach_Index += lngIdentifier_Length
                             If intOut_Item < intMax_Items Then
+                                Outgoing(intOut_Item) = ""
                                 intOut_Item += 1
                             Else
                                 Return False
