@@ -1110,7 +1110,7 @@ Public Module Tools
                                     Counter = 0
 
                                     'hollistic line sweep for begoan
-                                    Do Until Params_Main(Counter) = ""
+                                    Do Until Params_Main(Counter) Is Nothing
 
                                         'put all the broken up lines back together
                                         strClean_Line += Trim(Params_Main(Counter)) & "\n"
@@ -1683,12 +1683,13 @@ Public Module Tools
 
         Dim reg As RegistryKey
 
-        Registry.CurrentUser.CreateSubKey(strApplication_Registry_Path)
+        Registry.CurrentUser.CreateSubKey(strApplication_Registry_Path).Close()
 
         ' The key is reopened with write access (the True) because SetValue needs a writable
         ' key.
         reg = Registry.CurrentUser.OpenSubKey(strApplication_Registry_Path, True)
         reg.SetValue(Name, Value)
+        reg.Close()
 
     End Sub
 
@@ -1706,6 +1707,8 @@ Public Module Tools
             Return Convert.ToString(reg.GetValue(Name, ""))
         Catch
             Return ""
+        Finally
+            If reg IsNot Nothing Then reg.Close()
         End Try
 
     End Function
@@ -1724,6 +1727,8 @@ Public Module Tools
             Return Convert.ToString(regOpened.GetValue(Name, ""))
         Catch
             Return ""
+        Finally
+            If regOpened IsNot Nothing Then regOpened.Close()
         End Try
 
     End Function

@@ -48,6 +48,7 @@ Public Class ToolsTests
         Assert.Equal("a" & vbCrLf & "b", Multiline_Converter("a\nb"))
         Assert.Equal("a\nb", Multiline_Converter("a" & vbCrLf & "b", True))
         Assert.Equal("a\nb\n", Multiline_Converter("a " & vbCrLf & " b", True, True))
+        Assert.Equal("\na\n", Multiline_Converter(vbCrLf & "a", True, True))
     End Sub
 
     <Fact>
