@@ -225,9 +225,9 @@ Public Class RFE
     End Function
 
     Private Function Encrypt_Data(ByVal Incoming_String As String, Optional ByVal Recursions As Int16 = 3) As String
-        Dim Array_Index, Previous_Array_Base_Index, Current_Array_Base_Index As Int16
+        Dim Array_Index, Previous_Array_Base_Index, Current_Array_Base_Index As Integer
         Incoming_String = ASCIICodes(CInt(Random_Number(0, 80))) + Incoming_String
-        Dim Incoming_String_Length As Int16 = Len(Incoming_String)
+        Dim Incoming_String_Length As Integer = Len(Incoming_String)
         Previous_Array_Base_Index = Return_Index(CChar(Mid(Incoming_String, 1, 1))) + Return_Index(CChar(Mid(Incoming_String, 2, 1)))
         Encrypt_Data = CStr(ASCIICodes(Verify_Inbounds(Previous_Array_Base_Index)))
         For Array_Index = 2 To Incoming_String_Length
@@ -255,8 +255,8 @@ Public Class RFE
     End Function
 
     Private Function Decrypt_Data(ByVal Incoming_String As String, Optional ByVal Recursions As Int16 = 3) As String
-        Dim Incoming_String_Length As Int16 = Len(Incoming_String)
-        Dim Array_Index, Previous_Array_Base_Index, Current_Array_Base_Index As Int16
+        Dim Incoming_String_Length As Integer = Len(Incoming_String)
+        Dim Array_Index, Previous_Array_Base_Index, Current_Array_Base_Index As Integer
         Decrypt_Data = ""
         For Array_Index = Incoming_String_Length To 2 Step -1
             Current_Array_Base_Index = Return_Index(CChar(Mid(Incoming_String, Array_Index, 1)))

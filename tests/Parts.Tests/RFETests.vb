@@ -14,6 +14,13 @@ Public Class RFETests
     End Sub
 
     <Fact>
+    Public Sub A_text_longer_than_a_Short_can_count_goes_there_and_back()
+        Dim Engine As New RFE.RFE With {.Activation_Key = Key}
+        Dim strText As String = String.Concat(Enumerable.Repeat("Connect 10", 3300))
+        Assert.Equal(strText, Engine.Decrypt(Engine.Encrypt(strText, 0), 0))
+    End Sub
+
+    <Fact>
     Public Sub Serialize_then_Deserialize_gives_the_numerals_back_with_the_key()
         Dim Engine As New RFE.Serializer With {.Activation_Key = Key}
         Dim strSerial As String = Engine.Serialize("4096123")
