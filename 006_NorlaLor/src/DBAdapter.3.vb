@@ -151,8 +151,8 @@ Partial Public Module DBAdapter
                         '*** Initialize Default Programs
                         Dim idxCounter As Short, blnTemp_Array(GD.CFG.Preset_Programs.GetLength(0) - 1) As Boolean
                         ' There is one single-digit mark per row of Preset_Programs, read in that
-                        ' order. After the marks one column is skipped, and up to 200 characters
-                        ' of port text follow. For example, with 8 programs the marks are columns
+                        ' order. After the marks one column is skipped, and the port text follows
+                        ' to the end of the row. For example, with 8 programs the marks are columns
                         ' 232 to 239, column 240 is skipped, and the ports start at 241.
                         For idxCounter = 0 To CShort(GD.CFG.Preset_Programs.GetLength(0) - 1)
                             blnTemp_Array(idxCounter) = cint_to_bln(CShort(Mid(strSpliced_Input, idxInput_Position, 1)))
@@ -166,7 +166,7 @@ Partial Public Module DBAdapter
                         idxInput_Position += 1
 
                         '*** Initialize Open Ports
-                        GD.Data_Servers(idxDB).strRunning_Ports = Mid(strSpliced_Input, idxInput_Position, 200)
+                        GD.Data_Servers(idxDB).strRunning_Ports = Mid(strSpliced_Input, idxInput_Position)
                         '*** PORTS_COMMA_DELIMITED * VARCHAR(250)
 
                         '*** Has To Be Last Line To Avoid "command expired" (environment reset) error
