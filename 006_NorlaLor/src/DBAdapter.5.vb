@@ -80,6 +80,7 @@ Partial Public Module DBAdapter
         Public Sub db_User_Servers()
             GD.idxUser_Servers = 0
             Dim USOut As New System.IO.StreamWriter(GD.strDatabase_DIR & strUser_Servers_FileName)
+            Try
             USOut.WriteLine(GD.RFE.Encrypt(strUser_Servers_Field_Headers, 1))
 
             Do
@@ -116,7 +117,9 @@ Partial Public Module DBAdapter
                 GD.idxUser_Servers += 1
             Loop Until GD.idxUser_Servers = GD.User_Servers.GetLength(0)
             GD.idxUser_Servers = 0
-            USOut.Close()
+            Finally
+                USOut.Close()
+            End Try
         End Sub
     End Class
 End Module
