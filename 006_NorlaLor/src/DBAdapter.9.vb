@@ -327,7 +327,7 @@ Partial Public Module DBAdapter
         Public Sub db_User_PC()
 
             Dim oStreamWriter_User_PC = New StreamWriter(GD.strDatabase_DIR + strUser_PC_FileName)
-            strUser_PC_Field_Headers += GD.Inflate.Inflate("SoftwareAge", 10, False, " "c)
+            strUser_PC_Field_Headers = GD.Inflate.Inflate("SoftwareAge", 10, False, " "c)
             strUser_PC_Field_Headers += GD.Inflate.Inflate("PCQ_Version", 10, False, " "c)
             strUser_PC_Field_Headers += GD.Inflate.Inflate("PCQ_Space", 10, False, " "c)
             strUser_PC_Field_Headers += GD.Inflate.Inflate("Notebook_Model", 20, False, " "c)
@@ -348,7 +348,7 @@ Partial Public Module DBAdapter
         ''' </summary>
         Public Sub db_User_Finance()
             Dim oStreamWriter_User_Finance = New StreamWriter(GD.strDatabase_DIR + strUser_Finance_FileName)
-            strUser_Finance_Field_Headers += GD.Inflate.Inflate("AccountNumber", 10, False, " "c)
+            strUser_Finance_Field_Headers = GD.Inflate.Inflate("AccountNumber", 10, False, " "c)
             strUser_Finance_Field_Headers += GD.Inflate.Inflate("ToFrom", 10, False, " "c)
             strUser_Finance_Field_Headers += GD.Inflate.Inflate("Contact", 25, False, " "c)
             strUser_Finance_Field_Headers += GD.Inflate.Inflate("ContactNumber", 10, False, " "c)
