@@ -185,7 +185,7 @@ Not_Enough_Funds:
 
 
                 User_Virus(idxUser_Virus).intTotalCost = intTotalCost
-                User_Virus(idxUser_Virus).intTotalCost = intTotalCost
+                User_Virus(idxUser_Virus).intUpgradeCost = intUpgradeCost
 
             Catch
                 intUser_Virus_Records = intUser_Virus_Records - 1

@@ -79,6 +79,7 @@ Public Class DataTests
                      Assert.True(Add.db_User_Finance("Round Trip", "Bank", "555-0100", 250, "4:00 PM 1.20.04"))
                      Assert.True(Add.db_User_Virus("Round Trip", "A test virus", "Annoy", CFG.Antiviruses.AV2, ".exe", 1.5, "56k", "Ready", 1, 2, True, False, True,
                                                    False, True, False, "smart", 30, 2, 60, 30, "1.20.04", "1.21.04", 0.1D, 0.25D, 0.5D, 0.75D, 0.9D, 500, 100))
+                     Assert.Equal(100S, User_Virus(idxUser_Virus).intUpgradeCost)
                      Assert.True(Add.db_User_News("Round Trip", "The Daily", "First line.\nSecond line."))
                      Assert.True(Add.db_User_QUE("99", "4:00 PM 1.20.09", "Round Trip", "two", "three"))
                      Try
