@@ -75,15 +75,27 @@ Partial Module DBControls
                 ' Mid drops the token and the one character after it. For example,
                 ' "(programs)\Tools\" is read from position 12 (10 + 2), giving "Tools\", which is
                 ' appended to the OS programs folder. At most 200 characters are kept.
-                If Search.db_User_Servers(strIP_Address, False) = True Then Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_Programs_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(programs)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                If Search.db_User_Servers(strIP_Address, False) = True Then
+                    Dim blnAdded As Boolean = Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_Programs_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(programs)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                    idxUser_Servers = store_record
+                    Return blnAdded
+                End If
                 idxUser_Servers = store_record
             ElseIf Mid(strFile_Directory, 1, Len("(system)")) = "(system)" Then
                 Dim store_record As Short = idxUser_Servers
-                If Search.db_User_Servers(strIP_Address, False) = True Then Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_System_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(system)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                If Search.db_User_Servers(strIP_Address, False) = True Then
+                    Dim blnAdded As Boolean = Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_System_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(system)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                    idxUser_Servers = store_record
+                    Return blnAdded
+                End If
                 idxUser_Servers = store_record
             ElseIf Mid(strFile_Directory, 1, Len("(documents)")) = "(documents)" Then
                 Dim store_record As Short = idxUser_Servers
-                If Search.db_User_Servers(strIP_Address, False) = True Then Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_Documents_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(documents)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                If Search.db_User_Servers(strIP_Address, False) = True Then
+                    Dim blnAdded As Boolean = Add.db_User_File_Archive(strIP_Address, strFile_Name, Retrieve_OS_Documents_DIR(User_Servers(idxUser_Servers).strOS_Preset) & Mid(strFile_Directory, Len("(documents)") + 2, 200), strFile_Type, intFile_Size, intEncrypted, intCompressed, strFile_Date, blnFile_System, strFile_Data, blnOverwrite_Without_Prompt, blnSort_After_Add, blnFile_Merge)
+                    idxUser_Servers = store_record
+                    Return blnAdded
+                End If
                 idxUser_Servers = store_record
             End If
 
@@ -166,6 +178,8 @@ Cont1:      Try
             If idxLogin_Username = 0 Then idxLogin_Username = RandomNumber.Generate(0, intData_Passwords_Records - 1, 0)
             If idxLogin_Password = 0 Then idxLogin_Password = RandomNumber.Generate(0, intData_Passwords_Records - 1, 0)
 
+            Dim blnCounted As Boolean = False
+
             Try
                 'First set up the Owner index number
                 User_Servers(idxUser_Servers).strOwner = User_Data(idxUser_Data).strName
@@ -182,7 +196,8 @@ Cont1:      Try
                 User_Servers(idxUser_Servers).intBandwidth = intBandwidth
                 User_Servers(idxUser_Servers).strAntivirus = strAntivirus
                 User_Servers(idxUser_Servers).strOS_Preset = strOS_Preset
-                User_Servers(idxUser_Servers).Installed_Programs = Installed_Programs
+                Dim tmpData(CFG.Preset_Programs.GetLength(0) - 1) As Boolean
+                User_Servers(idxUser_Servers).Installed_Programs = tmpData
                 ' Copies CFG.Preset_Programs.GetLength(0) entries. Installed_Programs must hold at
                 ' least that many, or the copy throws and the function returns False.
                 Array.Copy(Installed_Programs, User_Servers(idxUser_Servers).Installed_Programs, CFG.Preset_Programs.GetLength(0))
@@ -196,10 +211,11 @@ Cont1:      Try
                 ' The counters and the active flag are set last, so a throw in any earlier
                 ' assignment leaves the slot inactive.
                 intUser_Servers_Records += 1
+                blnCounted = True
                 If intUser_Servers_Actual_Records < User_Servers.GetLength(0) Then intUser_Servers_Actual_Records += 1
                 User_Servers(idxUser_Servers).blnActive_Record = True
             Catch
-                intUser_Servers_Records -= 1
+                If blnCounted = True Then intUser_Servers_Records -= 1
                 Return False
             End Try
 
@@ -237,6 +253,8 @@ Cont1:      Try
                 idxLogin_Password = Data_Servers(iData_Servers).idxLogin_Password
             End If
 
+            Dim blnCounted As Boolean = False
+
             Try
                 'First set up the Owner index number
                 With User_Servers(idxUser_Servers)
@@ -271,10 +289,11 @@ Cont1:      Try
                 End With
 
                 intUser_Servers_Records += 1
+                blnCounted = True
                 If intUser_Servers_Actual_Records < User_Servers.GetLength(0) Then intUser_Servers_Actual_Records += 1
                 User_Servers(idxUser_Servers).blnActive_Record = True
             Catch
-                intUser_Servers_Records -= 1
+                If blnCounted = True Then intUser_Servers_Records -= 1
                 Return False
             End Try
 
