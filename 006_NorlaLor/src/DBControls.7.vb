@@ -45,7 +45,7 @@ Partial Module DBControls
                 ' skipped. Example: cursor 1, five actual records, only record 3 active: the
                 ' cursor steps to 2, then 3, and stops there with True. A cursor already at the
                 ' last counted position leaves the loop unrun and returns False.
-                Do Until _People_Next_Exists = True Or idxData_People = intData_People_Actual_Records - 1
+                Do Until _People_Next_Exists = True Or idxData_People >= intData_People_Actual_Records - 1
                     idxData_People = idxData_People + 1
                     If Data_People(idxData_People).blnActive_Record = True Then _People_Next_Exists = True
                 Loop
@@ -62,7 +62,7 @@ Partial Module DBControls
                 If _People_back_Exists = False Then idxData_People = idxTmp : Return False
             End If
             If Mode = "last" Then
-                idxData_People = intData_People_Actual_Records
+                idxData_People = intData_People_Actual_Records - 1
                 ' Walks downward and stops on the highest active record. If none is found before
                 ' -1, the cursor is restored.
                 Do Until _People_Last_Exists = True Or idxData_People = -1
@@ -126,7 +126,7 @@ Partial Module DBControls
                 If _Computers_back_Exists = False Then idxData_Computers = idxTmp : Return False
             End If
             If Mode = "last" Then
-                idxData_Computers = intData_Computers_Actual_Records
+                idxData_Computers = intData_Computers_Actual_Records - 1
                 Do Until _Computers_Last_Exists = True Or idxData_Computers = -1
                     If Data_Computers(idxData_Computers).blnActive_Record = True Then _Computers_Last_Exists = True Else idxData_Computers = idxData_Computers - 1
                 Loop
@@ -189,7 +189,7 @@ Partial Module DBControls
                 If _Hardware_back_Exists = False Then idxData_Hardware = idxTmp : Return False
             End If
             If Mode = "last" Then
-                idxData_Hardware = intData_Hardware_Actual_Records
+                idxData_Hardware = intData_Hardware_Actual_Records - 1
                 Do Until _Hardware_Last_Exists = True Or idxData_Hardware = -1
                     If Data_Hardware(idxData_Hardware).blnActive_Record = True Then _Hardware_Last_Exists = True Else idxData_Hardware = idxData_Hardware - 1
                 Loop
@@ -242,7 +242,7 @@ Partial Module DBControls
                 If _Buildings_back_Exists = False Then idxData_Buildings = idxTmp : Return False
             End If
             If Mode = "last" Then
-                idxData_Buildings = intData_Buildings_Actual_Records
+                idxData_Buildings = intData_Buildings_Actual_Records - 1
                 Do Until _Buildings_Last_Exists = True Or idxData_Buildings = -1
                     If Data_Buildings(idxData_Buildings).blnActive_Record = True Then _Buildings_Last_Exists = True Else idxData_Buildings = idxData_Buildings - 1
                 Loop
@@ -298,7 +298,7 @@ Partial Module DBControls
                 If _Servers_back_Exists = False Then idxData_Servers = idxTmp : Return False
             End If
             If Mode = "last" Then
-                idxData_Servers = intData_Servers_Actual_Records
+                idxData_Servers = intData_Servers_Actual_Records - 1
                 Do Until _Servers_Last_Exists = True Or idxData_Servers = -1
                     If Data_Servers(idxData_Servers).blnActive_Record = True Then _Servers_Last_Exists = True Else idxData_Servers = idxData_Servers - 1
                 Loop
@@ -359,7 +359,7 @@ Partial Module DBControls
             End If
 
             If Mode = "last" Then
-                idxData_Companies = intData_Companies_Actual_Records
+                idxData_Companies = intData_Companies_Actual_Records - 1
                 Do Until _Companies_Last_Exists = True Or idxData_Companies = -1
                     If Data_Companies(idxData_Companies).blnActive_Record = True Then _Companies_Last_Exists = True Else idxData_Companies = idxData_Companies - 1
                 Loop
@@ -422,7 +422,7 @@ Partial Module DBControls
             End If
 
             If Mode = "last" Then
-                idxData_Missions = intData_Missions_Actual_Records
+                idxData_Missions = intData_Missions_Actual_Records - 1
                 Do Until _Missions_Last_Exists = True Or idxData_Missions = -1
                     If Data_Missions(idxData_Missions).blnActive_Record = True Then _Missions_Last_Exists = True Else idxData_Missions = idxData_Missions - 1
                 Loop
@@ -482,7 +482,7 @@ Partial Module DBControls
             End If
 
             If Mode = "last" Then
-                idxData_Ports = intData_Ports_Actual_Records
+                idxData_Ports = intData_Ports_Actual_Records - 1
                 Do Until _Ports_Last_Exists = True Or idxData_Ports = -1
                     If Data_Ports(idxData_Ports).blnActive_Record = True Then _Ports_Last_Exists = True Else idxData_Ports = idxData_Ports - 1
                 Loop
