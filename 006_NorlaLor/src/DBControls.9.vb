@@ -168,7 +168,13 @@ Partial Module DBControls
             'First, let's begin the search by taking a stab at the center of the array. Even if the array only contains 2-5 records, perseverance pays off.
             GD.idxUser_File_Archive = GD.intUser_File_Archive_Records * 0.5
 
-            If strSearch_Key = "" Then Exit Function
+            If strSearch_Key = "" Then
+                'Restore the index to the caller's point of origin if requested.
+                If blnBackup_Index = True Then
+                    GD.idxUser_File_Archive = idx
+                End If
+                Exit Function
+            End If
 
             'When performing file searches, the search key is not case sensitive.
             strSearch_Key = strSearch_Key.ToLower()
