@@ -545,10 +545,9 @@ Skip_Removal_Routine:
                 User_Data(idxUser_Data).strSkin_Path = strSkin_Path
             Catch
                 'most likely cause of error is that one of the fields is too long for the database column'
-                'so to restore the db from a corrupt state, undo the increase to intUser_Data_Records'
-                intUser_Data_Records -= 1
+                'so to restore the db from a corrupt state, the delete routine below undoes the increase to intUser_Data_Records'
                 ' The failed slot is handed to the delete routine. That routine copies the last
-                ' row into it, blanks the last row and lowers both counters again.
+                ' row into it, blanks the last row and lowers both counters.
                 Delete.db_User_Data(idxUser_Data)
                 Return False 'writing has failed'
             End Try
