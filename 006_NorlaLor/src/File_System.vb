@@ -378,20 +378,24 @@ Public Class File_System
 
     End Sub
     Private Sub btnDecompress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDecompress.Click
+        If File_List.SelectedIndex = -1 Then Exit Sub 'A File is not selected.
         ' Each tool builds "verb:<folder><name>" from the current folder and the selected name. It
         ' opens the terminal with that command and then executes it.
         Launch_Terminal("unzip:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
         Execute_Terminal_Command("unzip:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
     End Sub
     Private Sub btnEncrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEncrypt.Click
+        If File_List.SelectedIndex = -1 Then Exit Sub 'A File is not selected.
         Launch_Terminal("encrypt:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
         Execute_Terminal_Command("encrypt:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
     End Sub
     Private Sub btnDecrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDecrypt.Click
+        If File_List.SelectedIndex = -1 Then Exit Sub 'A File is not selected.
         Launch_Terminal("decrypt:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
         Execute_Terminal_Command("decrypt:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
     End Sub
     Private Sub btnCompress_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCompress.Click
+        If File_List.SelectedIndex = -1 Then Exit Sub 'A File is not selected.
         Launch_Terminal("zip:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
         Execute_Terminal_Command("zip:" & AddressBar.Text & User_File_Archive(File_ID()).strFile_Name)
     End Sub
@@ -628,7 +632,7 @@ Public Class File_System
                 Launch_Dialog_Program_Installer(strOutput, User_File_Archive(idxUser_File_Archive).strFile_Name)
             ElseIf IS_Uninstaller(Replace_Linked_File_Data(idxUser_File_Archive, False), strOutput) Then
                 Launch_Dialog_Program_Uninstaller(strOutput, User_File_Archive(idxUser_File_Archive).strFile_Name)
-            ElseIf Len(User_File_Archive(File_ID()).strFile_Data) = 0 Then
+            ElseIf Len(User_File_Archive(idxUser_File_Archive).strFile_Data) = 0 Then
                 Message_Prompt("No file decoder currently available to view this file.", False, 1, False, True)
                 Exit Sub
             ElseIf Len(Remove_MCFTAG(Replace_Linked_File_Data(idxUser_File_Archive, False))) = 0 Then

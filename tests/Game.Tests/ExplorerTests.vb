@@ -257,6 +257,11 @@ Public Class ExplorerTests
                      Generate_Files_From_Preset_Relation("archiver1", "macross", LocalTime("d"), "users", True)
                      Try
                          Go_To(frmExplorer, "c:\documents\")
+                         ' With no row selected the tool has no file to work on.
+                         frmExplorer.File_List.SelectedIndex = -1
+                         frmExplorer.btnEncrypt.PerformClick()
+                         Game.Pump(500)
+                         Assert.True(Game.Open_Form(Of terminal)() Is Nothing OrElse Not Game.Open_Form(Of terminal)().Terminal_IO.Text.Contains("encrypt:"))
                          Select_Row(frmExplorer, "secret.txt")
                          frmExplorer.btnEncrypt.PerformClick()
                          Dim Until As Date = Now.AddSeconds(10)
