@@ -330,7 +330,12 @@ Public Class Finance
         Else
             ' strAmount is ByRef, so callers go on to use this rounded integer text. CInt rounds
             ' half to even, so "12.5" becomes 12 and "13.5" becomes 14.
-            strAmount = CInt(strAmount)
+            Try
+                strAmount = CInt(strAmount)
+            Catch ex As OverflowException
+                strReport &= "Please enter positive integral values into the textbox." & vbNewLine
+                blnDATA_is_VALID = False
+            End Try
         End If
 
         'regular checks
@@ -345,7 +350,7 @@ Public Class Finance
         ' Loan repayment is limited by the bank balance, not by cash on hand.
         If strTransaction_Mode = "deduct" Or strTransaction_Mode = "pay" Then 'checks for validity for deduct and pay mode
             If blnDATA_is_VALID Then
-                If CDbl(strAmount) > User_Data(idxUser_Data).intBalance Then
+                If If(strTransaction_Mode = "pay", Math.Min(CDbl(strAmount), CDbl(User_Data(idxUser_Data).intLoan)), CDbl(strAmount)) > User_Data(idxUser_Data).intBalance Then
                     strReport += "You do not have sufficient funds in your bank account for this transaction." & vbNewLine
                     blnDATA_is_VALID = False
                 End If
@@ -377,7 +382,7 @@ Public Class Finance
         If blnDATA_is_VALID AndAlso strTransaction_Mode = "pay" Then
             If CDbl(strAmount) > User_Data(idxUser_Data).intLoan Then
                 ' A repayment above the loan is cut down to the loan. With 500 owed, an entry of
-                ' 800 gives strAmount "500". The balance check above still uses the entered 800.
+                ' 800 gives strAmount "500". The balance check above already used the capped 500.
                 strAmount = CInt(User_Data(idxUser_Data).intLoan)
             End If
         End If

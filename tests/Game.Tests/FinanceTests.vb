@@ -68,6 +68,11 @@ Public Class FinanceTests
                          Assert.Equal(intBalance - intLoan, .intBalance)
                          Assert.StartsWith("To", CStr(frmFinance.lstFinance.Items(0)))
                          Assert.Equal(FormatCurrency(0), frmFinance.User_Loan.Text)
+                         ' So does repaying more than the bank holds, when the bank holds what is owed.
+                         Do_Operation(frmFinance.Loan, frmFinance.Loan_Get, "500", frmFinance)
+                         Do_Operation(frmFinance.Loan, frmFinance.Loan_Pay, CStr(.intBalance + 1), frmFinance)
+                         Assert.Equal(0, .intLoan)
+                         Assert.Equal(intBalance - intLoan, .intBalance)
                      End With
                      Close_Finance()
                  End Sub)
@@ -91,6 +96,10 @@ Public Class FinanceTests
                          Assert.Contains("sufficient funds on you", Game.Prompts(0))
                          Assert.Contains("positive integral", Game.Prompts(1))
                          Assert.Contains("maximum", Game.Prompts(2))
+                         ' A number too large for the game is refused as well.
+                         Do_Operation(frmFinance.Transaction, frmFinance.Deposit, "1e10", frmFinance)
+                         frmFinance.Cancel.PerformClick()
+                         Assert.Contains("positive integral", Game.Prompts(3))
                          Assert.Equal(intCash, .intCash)
                          Assert.Equal(intBalance, .intBalance)
                          Assert.Equal(intLoan, .intLoan)
