@@ -408,9 +408,9 @@ Module Form_Operator
         Dim intCMDLOG_Length As Short = 63
         Dim chrLine_Character_Replacement As Char
         Dim strTime As String
-        ' The wrapping loop below prints strIncoming_Temp, which is captured before identifier
-        ' removal and lower-casing. Those two steps therefore affect only the empty check and the
-        ' keyword tests, not the text that gets wrapped.
+        ' The wrapping loop below prints strIncoming_Temp, which is set again from strIncoming
+        ' after identifier removal and lower-casing. Those two steps therefore affect the empty
+        ' check, the keyword tests and the text that gets wrapped.
         Dim strIncoming_Temp As String = strIncoming
 
         strTime = ""
@@ -453,6 +453,7 @@ Module Form_Operator
             ' width the timestamp leaves. A 150-character message makes passes with 150 and then
             ' 87 characters left; the last 24 are printed after the loop. Exactly 63 or 126
             ' characters leave nothing over, so no trailing line is printed.
+            strIncoming_Temp = strIncoming
             Do
                 frmTerminal.Terminal_IO.Append(strMargin & Inflate.Inflate(strIncoming_Temp, intCMDLOG_Length + 21 - Len(strTime)) & strTime, True)
                 strIncoming_Temp = Mid(strIncoming_Temp, intCMDLOG_Length + 1, 10000)
