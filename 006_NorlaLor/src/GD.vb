@@ -402,7 +402,7 @@ Module GD
         End Try
 
         Try
-            Dim fsStream_Reader As New StreamReader(strInstall_DIR & strPlaylist_FileName)
+            Using fsStream_Reader As New StreamReader(strInstall_DIR & strPlaylist_FileName)
 
             ' Peek returns -1 at end of file.
             While fsStream_Reader.Peek <> -1
@@ -425,6 +425,7 @@ Module GD
 
             End While
             fsStream_Reader.Close()
+            End Using
         Catch
             Form_Operator.Message_Prompt("There was an error loading the music playlist.  " & _
                                          "Automatically disabling audio playback.", False, 1, False, True)
