@@ -82,8 +82,7 @@ Public Class Jukebox
         Mode = Mode.ToLower
         If Mode = "play" Then
             Media_Player_Remote("1")
-            ' With nothing selected (Back on the first track) Play takes the first track, as
-            ' Reload_Window selects it.
+            ' With nothing selected Play takes the first track, as Reload_Window selects it.
             If Playlist.SelectedIndex = -1 Then Playlist.SelectedIndex = 0
         End If
         If Mode = "stop" Then
@@ -93,11 +92,11 @@ Public Class Jukebox
         End If
         If Mode = "back" Then
             Try
-                ' Stepping back from index 0 gives -1, which clears the selection and returns
-                ' without playing. Going lower throws, and the Catch selects the first track.
+                ' Stepping back from index 0 gives -1, so the first track is selected again and
+                ' played. Going lower throws, and the Catch selects the first track.
                 Playlist.SelectedIndex -= 1
                 If Playlist.SelectedIndex <= -1 Then
-                    Exit Sub
+                    Playlist.SelectedIndex = 0
                 End If
             Catch
                 Try
@@ -125,8 +124,8 @@ Public Class Jukebox
         Media_Player_Remote(Playlist.SelectedItem)
         lblSong_Title.Text = strSong_Names(idxPlaylist)
         intTrackLength = intSong_Length(idxPlaylist)
-        ' Counts whole minutes, up to 9 at most. Exact multiples of 60 are not counted, so 200 s
-        ' gives 3:20, while 180 s gives 2:60.
+        ' Counts whole minutes, up to 9 at most. The minutes and seconds are then taken straight
+        ' from the length below, so 200 s gives 3:20 and 180 s gives 3:00.
         While idxTrack_Progress <> intTrackLength
             If idxTrack_Progress = 60 Then DurationMinutes += 1
             If idxTrack_Progress = 120 Then DurationMinutes += 1
@@ -139,15 +138,16 @@ Public Class Jukebox
             If idxTrack_Progress = 540 Then DurationMinutes += 1
             idxTrack_Progress += 1
         End While
-        DurationSeconds = intTrackLength - (DurationMinutes * 60)
+        DurationMinutes = intTrackLength \ 60
+        DurationSeconds = intTrackLength Mod 60
         Tracker.Enabled = True
     End Sub
     Private Sub Tracker_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tracker.Tick
-        ' Runs once per second (Interval 1000). At zero the seconds roll to 60 and the minutes
-        ' drop, so the label shows "1:60" rather than "2:00".
+        ' Runs once per second (Interval 1000). Below zero the seconds roll to 59 and the minutes
+        ' drop, so the label shows "2:00" and then "1:59". At 0:00 the next track loads.
         DurationSeconds = DurationSeconds - 1
-        If DurationSeconds <= 0 Then
-            DurationSeconds = 60
+        If DurationSeconds < 0 Then
+            DurationSeconds = 59
             DurationMinutes -= 1
         End If
         ' Pads one-digit seconds, so 5 shows as ":05".
@@ -157,7 +157,7 @@ Public Class Jukebox
             lblSong_Title.Text = strSong_Names(idxPlaylist) & "  " & DurationMinutes & ":" & DurationSeconds
         End If
         'load up next track or load a random next track
-        If DurationMinutes = -1 And DurationSeconds = 60 Then
+        If DurationMinutes < 0 Or (DurationMinutes = 0 And DurationSeconds = 0) Then
             If chkRandom.Checked Then
                 Load_Track("rnd")
             Else

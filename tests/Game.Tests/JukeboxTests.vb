@@ -45,9 +45,11 @@ Public Class JukeboxTests
                      Assert.Equal(strMedia_DIR & "Silent Track B.swf", Movie())
                      Click(frmJukebox.btnBack)
                      Assert.Equal(strMedia_DIR & "Silent Track A.swf", Movie())
-                     ' Back on the first track clears the selection; Play then plays the first track.
+                     ' Back on the first track plays it again, its countdown running.
+                     Frm_Player_Reset(frmJukebox)
                      Click(frmJukebox.btnBack)
-                     Assert.Equal(-1, frmJukebox.Playlist.SelectedIndex)
+                     Assert.Equal(strMedia_DIR & "Silent Track A.swf", Movie())
+                     Assert.True(frmJukebox.Tracker.Enabled)
                      Frm_Player_Reset(frmJukebox)
                      Click(frmJukebox.btnPlay)
                      Assert.Equal(strMedia_DIR & "Silent Track A.swf", Movie())
