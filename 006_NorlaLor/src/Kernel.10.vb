@@ -202,22 +202,9 @@ Partial Module Kernel
                             intLast_Index += 1
                             strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
                         ElseIf intIP_Start(0) = intCurrent_IP(0) Or intCurrent_IP(0) = intIP_End(0) Then
-                            If intIP_Start(1) < intCurrent_IP(1) And intCurrent_IP(1) < intIP_End(1) Then
+                            If IP_Value(intIP_Start) <= IP_Value(intCurrent_IP) And IP_Value(intCurrent_IP) <= IP_Value(intIP_End) Then
                                 intLast_Index += 1
                                 strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                            ElseIf intIP_Start(1) = intCurrent_IP(1) Or intCurrent_IP(1) = intIP_End(1) Then
-                                If intIP_Start(2) < intCurrent_IP(2) And intCurrent_IP(2) < intIP_End(2) Then
-                                    intLast_Index += 1
-                                    strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                                ElseIf intIP_Start(2) = intCurrent_IP(2) Or intCurrent_IP(2) = intIP_End(2) Then
-                                    If intIP_Start(3) < intCurrent_IP(3) And intCurrent_IP(3) < intIP_End(3) Then
-                                        intLast_Index += 1
-                                        strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                                    ElseIf User_Servers(idxUser_Servers).strWANIP_Address = strIP_Val_Start Or User_Servers(idxUser_Servers).strWANIP_Address = strIP_Val_End Then
-                                        intLast_Index += 1
-                                        strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                                    End If
-                                End If
                             End If
                         End If
                     Loop Until intLast_Index = 50 OrElse Nav.db_User_Servers("next", True) = False
@@ -280,6 +267,9 @@ Partial Module Kernel
             End If
 
         End Sub
+        Private Function IP_Value(ByVal intOctets() As Integer) As Long
+            Return CLng(intOctets(0)) * 1000000000L + CLng(intOctets(1)) * 1000000L + CLng(intOctets(2)) * 1000L + intOctets(3)
+        End Function
         ''' <summary>
         ''' Runs once per queued tick. It ensures a "decrypt &lt;name&gt;" task exists, takes off
         ''' one step of work and queues itself again. At zero or below it clears the file's
