@@ -16,6 +16,7 @@ Partial Module Kernel
 
       If GD.Search.db_User_Servers(strWANIP_Address, False) = True Then
         If intUser_File_Archive_Index > -1 OrElse GD.Search.db_User_File_Archive(strFile_Path, strWANIP_Address, False) = True Then
+          If intUser_File_Archive_Index = -1 Then : intUser_File_Archive_Index = GD.idxUser_File_Archive : End If
           Dim blnInfected As Boolean : Dim blnQuarantined As Boolean
           Dim strVirus_Data As String : Dim strVirus_Key As String
 
