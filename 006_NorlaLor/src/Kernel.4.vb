@@ -1086,8 +1086,15 @@ Partial Module Kernel
     Public Function Select_Random_Virus_Index()
         Dim bln_Fnd As Boolean = False
         Dim numRandom As Short
+        Dim blnOwns_Any As Boolean = False
 
-        Do Until bln_Fnd = True
+        ' Checks that at least one record in the drawn range belongs to the current user. If
+        ' none does, no draw is made and 0 is returned.
+        For idxCheck As Integer = 0 To Math.Min(CInt(intUser_Virus_Records), User_Virus.GetUpperBound(0))
+            If User_Virus(idxCheck).strOwner = User_Data(idxUser_Data).strName Then blnOwns_Any = True
+        Next
+
+        Do Until bln_Fnd = True Or Not blnOwns_Any
             ' Draws with 0 and intUser_Virus_Records as the bounds.
             numRandom = RandomNumber.Generate(0, CInt(intUser_Virus_Records), 0)
             ' Keeps drawing until the drawn record's owner equals the current user's name.
