@@ -195,7 +195,7 @@ Exit_Function:
             idxTask_Manager += 1S
         Loop
         'Calculate Resource Reduction Needed IF total priority exceeds maximum usable resource(s).
-        If intTotal_Resource_Needed >= intMax_CPU Then
+        If intMax_CPU <= 0S Then
             decResource_Reduction = 1D
         ElseIf intTotal_Resource_Needed > 0S Then
             ' The factor spreads the remaining percentage over the summed priorities. With 94 of
@@ -562,7 +562,7 @@ Cont:
                 intRouting_HOPS += 1S
                 blnSuccessfully_Added = True
             ElseIf strRouting_WANIP(idxRouting) = strWANIP_Address Then
-                Return blnSuccessfully_Added
+                GoTo Exit_Function
             End If
             idxRouting += 1S
         Loop
@@ -586,16 +586,27 @@ Exit_Function:
                 intRouting_Node_Security_Level(idxRouting) = intRouting_Node_Security_Level(idxRouting + 1S)
                 intRouting_Bandwidth(idxRouting) = intRouting_Bandwidth(idxRouting + 1S)
                 blnDelete_Initiated = True
+                intRouting_HOPS -= 1S
             End If
             idxRouting += 1S
         Loop
+        If blnDelete_Initiated = False And strWANIP_Address = strRouting_WANIP(idxRouting) Then
+            blnDelete_Initiated = True
+            intRouting_HOPS -= 1S
+        End If
+        If blnDelete_Initiated = True Then
+            strRouting_WANIP(idxRouting) = ""
+            intRouting_Node_Security_Level(idxRouting) = 0S
+            intRouting_Bandwidth(idxRouting) = 0S
+            Call Retrieve_Routing_Bandwidth()
+        End If
     End Sub
     Public Sub Clear_Routing_Table()
         idxRouting = 0S
         Do Until idxRouting = strRouting_WANIP.GetLength(0)
             strRouting_WANIP(idxRouting) = ""
             intRouting_Node_Security_Level(idxRouting) = 0S
-            intRouting_Bandwidth(0) = 0S
+            intRouting_Bandwidth(idxRouting) = 0S
             idxRouting += 1S
         Loop
         ' Reseeding restores the rule that slot 0 is the player's PC and the chain is one hop.
