@@ -576,6 +576,9 @@ Partial Module Kernel
         Dim blnPreset_Program_Installations(), blnSuccessful As Boolean
         Dim idxPreset_Programs As Short
 
+        'Default Successful Action
+        blnSuccessful = True
+
         'Set Programs
         ReDim blnPreset_Program_Installations(CFG.Preset_Programs.GetLength(0) - 1)
 
