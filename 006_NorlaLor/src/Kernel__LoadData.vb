@@ -175,6 +175,7 @@ Partial Module Kernel
             Dim intInfect_Limit As Short = 30
             Dim tmpIndex As Short = GD.idxUser_File_Archive
             Dim Infect_Code As Short = GD.RandomNumber.Generate(10, 99)
+            Dim blnEligible_Found As Boolean = False
 
             If strWANIP_Address = "" Then strWANIP_Address = GD.strCurrent_Host_WAN_IP
             If blnVerify_Valid_Virus = True Then If Not GD.Search.db_User_Virus(strVirus_Name) Then Exit Sub
@@ -188,12 +189,14 @@ Partial Module Kernel
                             If GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Type <> "[DIR]" And GD.User_File_Archive(GD.idxUser_File_Archive).strFile_Type <> ".eml" Then
                                 Dim NewSecurity_ID As String = ""
                                 Dim NewControl_ID As String = ""
+                                blnEligible_Found = True
                                 If IS_Infected(NewSecurity_ID, NewControl_ID) = False Then intQuantity -= 1 Else intInfect_Limit -= 1
                             End If
                         End If
                     Else
                         ' At the end of the records the position rewinds to this IP's first
                         ' record, so the scan wraps around.
+                        If blnEligible_Found = False Then intInfect_Limit = 0
                         GD.Nav.db_User_File_Archive(strWANIP_Address)
                     End If
                 End While

@@ -187,6 +187,15 @@ Public Class QueueTests
                      Assert.True(Search.db_User_File_Archive("c:\queue_q.dat", "users", False))
                      Assert.Equal("quarantine:", User_File_Archive(idxUser_File_Archive).strFile_Data)
                      Remove_File("c:\queue_q.dat")
+                     ' A corruptor on a host that holds only a folder finds no file to infect, and the game goes on.
+                     Add.db_User_File_Archive("10.9.8.7", "start", "!Archive", " ", 0, 0, 0, "Get Local Date", False, "", True, True, False)
+                     Add.db_User_File_Archive("10.9.8.7", "empty\", "c:\", "[DIR]", 0, 0, 0, "Get Local Date", False, "", True, True)
+                     Add.db_User_QUE("corruptor42", LocalTime("td"), "1", "10.9.8.7")
+                     QCheck.Check()
+                     For Each strPath As String In {"!Archivestart", "c:\empty\"}
+                         Assert.True(Search.db_User_File_Archive(strPath, "10.9.8.7", False))
+                         Delete.db_User_File_Archive(idxUser_File_Archive, True, False)
+                     Next
                      Remove_New_Entries(Before)
                  End Sub)
     End Sub
