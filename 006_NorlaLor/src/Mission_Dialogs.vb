@@ -247,9 +247,9 @@ Public Class Mission_Dialogs
 		End If
 
 		If strInsertion_Key <> "" And strRemoval_Key <> "" Then
-			' Unlike the list built in Compile_MCFiles_To_Be_Dealth_With, the insertion key is
+			' As in the list built in Compile_MCFiles_To_Be_Dealth_With, the removal key is
 			' written first here.
-			strResponse &= "\n\nModify: [" & strInsertion_Key & "] to\n [" & strRemoval_Key & "]\n\n"
+			strResponse &= "\n\nModify: [" & strRemoval_Key & "] to\n [" & strInsertion_Key & "]\n\n"
 			Return strResponse
 		End If
 	End Function
