@@ -169,7 +169,7 @@ Public Class NewUser : Inherits System.Windows.Forms.Form
 
         If Not blnFreelance Then
 
-            Dim Newbie_Form As New intro
+            Using Newbie_Form As New intro
 
             With Newbie_Form
                 .Top = CType(intWindow_Parent_Top, Integer) : .Left = CType(intWindow_Parent_Left, Integer) : .Width = 800 : .Height = 600
@@ -185,6 +185,7 @@ Public Class NewUser : Inherits System.Windows.Forms.Form
                     Exit Sub
                 End If
             End If
+            End Using
 
         End If
 
