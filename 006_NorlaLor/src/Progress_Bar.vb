@@ -8,7 +8,7 @@ Public Class Progress_Bar
         slider_back.BackgroundImage = Skins.imgLoading_Bar(0I)
         slider_top.BackgroundImage = Skins.imgLoading_Bar(1I)
         TopMost = True
-        If blnFull_Screen_Mode Then
+        If Fullscreen Then
             Width = 800I
             Height = 600I
             Top = CInt(intWindow_Parent_Top)
