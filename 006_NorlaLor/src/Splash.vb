@@ -228,6 +228,7 @@ Public Class Splash
 
     If intVideo_Playtime_Remaining = 1 Then
       Video_Runtime.Enabled = False
+      blnVideo_Playing = False
 
       If blnAudio_Enabled = True Then
         Jukebox_Commander("play")
@@ -354,6 +355,7 @@ Public Class Splash
 
     Webupdate = True
     objWebClient = New Net.WebClient
+    Using objWebClient
 
     Try
       lblInfo.Text = "Contacting Server..."
@@ -415,6 +417,7 @@ Public Class Splash
       MessageBox.Show("The update file was unable to autoload. It has been saved to." _
                       & vbCrLf & strUpdate_DIR & strNew_Update_Filename)
     End Try
+    End Using
 
   End Function
 
