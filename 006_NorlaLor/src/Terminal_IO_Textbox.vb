@@ -202,7 +202,7 @@ Partial Public Class Terminal_IO_Textbox
                     OUT = 0
                     Return OUT
                 End If
-                If Percentage >= 1 Then
+                If Percentage >= 1 AndAlso Max - Viewable_Lines > 0 Then
                     OUT = Max - Viewable_Lines
                     Return OUT
                 End If
@@ -252,7 +252,7 @@ Partial Public Class Terminal_IO_Textbox
     End Property
     Public Overrides Property ForeColor() As System.Drawing.Color
         Get
-            Return slider.BackColor
+            Return txtOutput.ForeColor
 
         End Get
         Set(ByVal value As System.Drawing.Color)
@@ -333,20 +333,20 @@ Partial Public Class Terminal_IO_Textbox
                     If Lines(intloop).Dont_Format Then
                         ' Backslashes are doubled so they show as text instead of starting RTF
                         ' control words.
-                        currentRTFcontents &= RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\") & "\par" & RFTColor_Presets(RTFColors.Peripheral) & vbNewLine
+                        currentRTFcontents &= RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}") & "\par" & RFTColor_Presets(RTFColors.Peripheral) & vbNewLine
                     Else
                         ' Only Contents takes the line's colour; the margin, separators and
                         ' timestamp are written in the Peripheral colour.
-                        currentRTFcontents &= Lines(intloop).Margin & FIELD_PARSE_KEY & RFTColor_Presets(Lines(intloop).Color_Code) & Lines(intloop).Contents.Replace("\", "\\") & RFTColor_Presets(RTFColors.Peripheral) & FIELD_PARSE_KEY & Lines(intloop).Timestamp & "\par" & vbNewLine
+                        currentRTFcontents &= Lines(intloop).Margin & FIELD_PARSE_KEY & RFTColor_Presets(Lines(intloop).Color_Code) & Lines(intloop).Contents.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}") & RFTColor_Presets(RTFColors.Peripheral) & FIELD_PARSE_KEY & Lines(intloop).Timestamp & "\par" & vbNewLine
 
                     End If
                 Else
                     If Lines(intloop).Dont_Format Then
-                        currentRTFcontents &= RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\") & "\par" & RFTColor_Presets(RTFColors.Standard) & vbNewLine
+                        currentRTFcontents &= RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}") & "\par" & RFTColor_Presets(RTFColors.Standard) & vbNewLine
                     Else
                         ' With colouring off every part of the line is written in the Standard
                         ' colour.
-                        currentRTFcontents &= Lines(intloop).Margin & FIELD_PARSE_KEY & RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\") & RFTColor_Presets(RTFColors.Standard) & FIELD_PARSE_KEY & Lines(intloop).Timestamp & "\par" & vbNewLine
+                        currentRTFcontents &= Lines(intloop).Margin & FIELD_PARSE_KEY & RFTColor_Presets(RTFColors.Standard) & Lines(intloop).Contents.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}") & RFTColor_Presets(RTFColors.Standard) & FIELD_PARSE_KEY & Lines(intloop).Timestamp & "\par" & vbNewLine
                     End If
                 End If
 SkipLine:

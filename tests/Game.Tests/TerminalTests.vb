@@ -291,6 +291,10 @@ Public Class TerminalTests
                      Try
                          Assert.Contains("Unidentified Command: frobnicate", Enter(frmTerminal, "frobnicate:now"))
                          Assert.Contains("Unidentified Command: frobnicate", Enter(frmTerminal, "frobnicate"))
+                         ' Braces show as typed in the terminal's window.
+                         Enter(frmTerminal, "{frob}")
+                         Dim txtOutput As RichTextBox = frmTerminal.Terminal_IO.GetType().GetProperty("txtOutput", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frmTerminal.Terminal_IO)
+                         Assert.Contains("Unidentified Command: {frob}", txtOutput.Text)
                          Assert.Contains("Error Parseing Command Arguments.", Enter(frmTerminal, "connect:"))
                          Assert.Contains("Error Parseing Command Arguments.", Enter(frmTerminal, "copy:c:\documents\user\notes.txt"))
                          Assert.Contains("Unable to locate script.", Enter(frmTerminal, "run:"))
