@@ -496,7 +496,7 @@ Public Class downtown
 
 
             ' -------------- Show Suspect's Health
-            Health_Slider_Front.Height = Health_Slider_Back.Height * (1 - decSuspect_Health)
+            Health_Slider_Front.Height = Health_Slider_Back.Height * decSuspect_Health
 
             ' ------------- Arrest the Suspect
             If decSuspect_Health <= 0 Then
@@ -1177,27 +1177,39 @@ Public Class downtown
         If GD.blnSecurity_Alerted = True Then
             ' ---------- Send Out Extra Units
             If SWAT3.blnSent = True And SWAT3.intExtra > 0 Then
-                Suspect_Caught(SWAT3.intExtra)
+                SWAT3.intTotal += SWAT3.intExtra
+                SWAT3.intExtra = 0
+                Suspect_Caught(SWAT3.intTotal)
                 Exit Sub
             End If
             If SWAT2.blnSent = True And SWAT2.intExtra > 0 Then
-                Suspect_Caught(SWAT2.intExtra)
+                SWAT2.intTotal += SWAT2.intExtra
+                SWAT2.intExtra = 0
+                Suspect_Caught(SWAT2.intTotal)
                 Exit Sub
             End If
             If SWAT1.blnSent = True And SWAT1.intExtra > 0 Then
-                Suspect_Caught(SWAT1.intExtra)
+                SWAT1.intTotal += SWAT1.intExtra
+                SWAT1.intExtra = 0
+                Suspect_Caught(SWAT1.intTotal)
                 Exit Sub
             End If
             If FBI.blnSent = True And FBI.intExtra > 0 Then
-                Suspect_Caught(FBI.intExtra)
+                FBI.intTotal += FBI.intExtra
+                FBI.intExtra = 0
+                Suspect_Caught(FBI.intTotal)
                 Exit Sub
             End If
             If Officers.blnSent = True And Officers.intExtra > 0 Then
-                Suspect_Caught(Officers.intExtra)
+                Officers.intTotal += Officers.intExtra
+                Officers.intExtra = 0
+                Suspect_Caught(Officers.intTotal)
                 Exit Sub
             End If
             If Guards.blnSent = True And Guards.intExtra > 0 Then
-                Suspect_Caught(Guards.intExtra)
+                Guards.intTotal += Guards.intExtra
+                Guards.intExtra = 0
+                Suspect_Caught(Guards.intTotal)
                 Exit Sub
             End If
         End If
@@ -1393,7 +1405,7 @@ Public Class downtown
 
         intIDX = Building_IDX()
 
-        If GD.User_Data(GD.idxUser_Data).strTimeAMPM = "PM" Then
+        If (GD.User_Data(GD.idxUser_Data).strTimeAMPM = "PM") <> (GD.User_Data(GD.idxUser_Data).intTimeHour = 12) Then
             intReduction = 12
         End If
         If intIDX = -1 Then Exit Sub
@@ -1405,8 +1417,9 @@ Public Class downtown
         txtBuildingGuards.Text = GD.Data_Buildings(GD.idxData_Buildings).intGuards
         txtBuildingCameras.Text = GD.Data_Buildings(GD.idxData_Buildings).intCameras
         txtBuildingSecurityMeasures.Text = GD.Data_Buildings(GD.idxData_Buildings).strSecurity
-        ' Hours 1 to 12 read the table as they are, and "PM" adds 12 so the afternoon and evening
-        ' entries are used. Example: 3 PM reads entry 15 (0.95), so 200 employees show as 190.
+        ' Hours 1 to 11 read the table as they are, and "PM" adds 12 so the afternoon and evening
+        ' entries are used; 12 PM reads entry 12 and 12 AM reads entry 24. Example: 3 PM reads
+        ' entry 15 (0.95), so 200 employees show as 190.
         ' CInt rounds halves to even.
         txtBuildingActiveEmployees.Text = CInt(GD.Data_Buildings(GD.idxData_Buildings).intEmployees * decPopulationShifts(GD.User_Data(GD.idxUser_Data).intTimeHour + intReduction))
         txtBuildingVisitors.Text = CInt(GD.Data_Buildings(GD.idxData_Buildings).intVisitors * decPopulationShifts(GD.User_Data(GD.idxUser_Data).intTimeHour + intReduction))

@@ -200,10 +200,16 @@ Public Class StreetTests
                      Assert.Equal(Data_Buildings(idxData_Buildings).strName, frmDowntown.txtBuildingName.Text)
                      ' The first profile already counts the people in at this hour.
                      Dim Shares As Object() = GetType(downtown).GetField("decPopulationShifts", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmDowntown)
-                     Dim intHour As Integer = User_Data(idxUser_Data).intTimeHour + If(User_Data(idxUser_Data).strTimeAMPM = "PM", 12, 0)
+                     Dim intHour As Integer = User_Data(idxUser_Data).intTimeHour + If((User_Data(idxUser_Data).strTimeAMPM = "PM") <> (User_Data(idxUser_Data).intTimeHour = 12), 12, 0)
                      Dim intEmployees As Integer = CInt(Data_Buildings(idxData_Buildings).intEmployees * Shares(intHour))
                      Assert.True(intEmployees > 0)
                      Assert.Equal(CStr(intEmployees), frmDowntown.txtBuildingActiveEmployees.Text)
+                     ' At noon the day's share counts, not the night's.
+                     Dim intTimeHour As Integer = User_Data(idxUser_Data).intTimeHour, strTimeAMPM As String = User_Data(idxUser_Data).strTimeAMPM
+                     User_Data(idxUser_Data).intTimeHour = 12 : User_Data(idxUser_Data).strTimeAMPM = "PM"
+                     frmDowntown.Download_Building_Profile()
+                     Assert.Equal(CStr(CInt(Data_Buildings(idxData_Buildings).intEmployees * Shares(12))), frmDowntown.txtBuildingActiveEmployees.Text)
+                     User_Data(idxUser_Data).intTimeHour = intTimeHour : User_Data(idxUser_Data).strTimeAMPM = strTimeAMPM
                      blnSecurity_Alerted = False
                      frmDowntown.btnInfiltrate.PerformClick()
                      Assert.True(blnBuilding_Infiltrated)
