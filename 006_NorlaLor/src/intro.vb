@@ -107,6 +107,7 @@ Public Class intro
     Private Sub slow_exit_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles slow_exit.Tick
         ' Hide is what actually removes the screen, because the Close below is always cancelled by
         ' intro_Closing.
+        slow_exit.Enabled = False
         Me.Hide()
         Me.Close()
 
