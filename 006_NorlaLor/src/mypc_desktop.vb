@@ -39,7 +39,7 @@ Partial Public Class mypc_desktop
             Call Apply_Skin()
         Else
             Skins.Load_Skin(strDefault_Skin_SHX)
-            User_Data(idxUser_Data).strSkin_Path = OpenFile.FileName
+            User_Data(idxUser_Data).strSkin_Path = strDefault_Skin_SHX
             Call Apply_Skin()
         End If
         blnCountdown_Begun = False
@@ -448,7 +448,7 @@ Partial Public Class mypc_desktop
                         Call Apply_Skin()
                     Else
                         Skins.Load_Skin(strDefault_Skin_SHX)
-                        User_Data(idxUser_Data).strSkin_Path = OpenFile.FileName
+                        User_Data(idxUser_Data).strSkin_Path = strDefault_Skin_SHX
                         Call Apply_Skin()
                     End If
                     Me.BackgroundImage = Skins(0)
@@ -616,7 +616,7 @@ Partial Public Class mypc_desktop
             Else
                 Call Message_Prompt("Failed to Load Skin", False, 1, False, True)
                 Skins.Load_Skin(strDefault_Skin_SHX)
-                User_Data(idxUser_Data).strSkin_Path = OpenFile.FileName
+                User_Data(idxUser_Data).strSkin_Path = strDefault_Skin_SHX
                 Call Apply_Skin()
             End If
         End If

@@ -96,6 +96,7 @@ Public Class SkinTests
                      Choose_In_File_Dialog(frmDesktop.OpenFile, strBroken)
                      Click(frmDesktop.btnLoad_Skin)
                      Assert.Contains("Failed to Load Skin", Game.Prompts)
+                     Assert.Equal(strDefault_Skin_SHX, User_Data(idxUser_Data).strSkin_Path)
                      Assert.NotNull(Skins.imgIcon_Email(0))
                      Assert.Same(Skins.imgIcon_Email(0), frmDesktop.picDesktop_Email.Image)
 
