@@ -30,7 +30,7 @@ Public Class pcq_monitor
         If GD.Nav.db_User_File_Archive("users", True) = True Then
             ' Steps back one so that the first tick's "ipnext" lands on the first archive entry.
             GD.idxUser_File_Archive -= 1
-            Scan.Enabled = True
+            Scan.Enabled = (intTotal_User_Files > 0)
         End If
     End Sub
 
