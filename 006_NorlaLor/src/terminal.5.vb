@@ -349,7 +349,7 @@ Partial Public Class terminal
         ' The duration grows with the file's encryption level and size and shrinks with program
         ' level.
         Dim scrLevel, scrQuality As Int16
-        Dim intCompiledTime As Int16
+        Dim intCompiledTime As Integer
         Dim intPriority As Int16
         ' Works on a copy, so any change made by Parse_Command_Priority does not reach
         ' strCommand_Arguments. The file search below uses the copy.
@@ -370,8 +370,8 @@ Partial Public Class terminal
                     Exit Sub
                 End If
 
-                ' Every step is stored in Int16, so each value is rounded and must stay within
-                ' 32767. Example: level 4 gives 300, encryption 2 gives 600, size 50000 gives 300,
+                ' Every step is stored in an Integer, so each value is rounded. Example: level 4
+                ' gives 300, encryption 2 gives 600, size 50000 gives 300,
                 ' quality 90 gives 330, and the +1 makes 331.
                 intCompiledTime = (20 * 60 / scrLevel)
                 intCompiledTime = intCompiledTime * User_File_Archive(idxUser_File_Archive).intEncrypted ' Encryption Level
@@ -381,8 +381,10 @@ Partial Public Class terminal
                     (1 - (scrQuality / 100)))
 
                 ' The +1 keeps the duration at least 1 when a small file rounds the size step to
-                ' 0, for quality up to 200.
+                ' 0, for quality up to 200. The countdown (queue entry 23) takes a Short, so the
+                ' duration stops at 32767.
                 intCompiledTime = intCompiledTime + 1
+                If intCompiledTime > Short.MaxValue Then intCompiledTime = Short.MaxValue
                 If Start_Proccess("decrypt " & User_File_Archive(idxUser_File_Archive).strFile_Name, intPriority, intCompiledTime, strDecr_Arguments, True) Then
                     If Add.db_User_QUE(23, FutureTime(1, 0, 0, False, False),
                         intCompiledTime,
@@ -502,6 +504,7 @@ Partial Public Class terminal
                     Else
                         Add.db_User_QUE(0, FutureTime(1, 0, 0, False, False), User_File_Archive(idxUser_File_Archive).strFile_Name & " decompression could not initialize.",
                             "Error", "")
+                        End_Proccess("decomp " & User_File_Archive(idxUser_File_Archive).strFile_Name, -1)
                     End If
                 End If
                 Switch_Task_Manager(True, False)
@@ -552,6 +555,7 @@ Partial Public Class terminal
                     Else
                         Add.db_User_QUE(0, FutureTime(1, 0, 0, False, False), User_File_Archive(idxUser_File_Archive).strFile_Name & " compression could not initialize.",
                             "Error", "")
+                        End_Proccess("compress " & User_File_Archive(idxUser_File_Archive).strFile_Name, -1)
                     End If
                 End If
                 Switch_Task_Manager(True, False)
