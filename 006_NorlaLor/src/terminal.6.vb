@@ -135,6 +135,7 @@ Partial Public Class terminal
             Else
                 User_File_Archive(idxUser_File_Archive).strFile_Data = Multiline_Converter.Converter(txtEditor.Text, True, True)
             End If
+            CMDPrompt("File Contents Saved", "CLOSE", False, True, True)
         Else
             CMDPrompt("Unable to save file modifications.", "ERROR", False, True, True)
         End If
@@ -144,7 +145,6 @@ Partial Public Class terminal
         strEdit_File_MCFTag = ""
         strOpened_File_Path = ""
         strOpened_File_IP = ""
-        CMDPrompt("File Contents Saved", "CLOSE", False, True, True)
     End Sub
     Private Sub CMD_Timestamp()
         If blnTimestamp = True Then
