@@ -219,10 +219,10 @@ Partial Public Class terminal
                     strSyntax = "CMD UPLOAD:[Complete Local Filepath]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "run:", False) Then
                     strSyntax = "CMD RUN:[Script Filepath]:[IP]"
-                ElseIf HAS_Embedded_Value(txtCommand.Text, "zip:", False) Then
-                    strSyntax = "CMD ZIP:[Filepath];[Priority]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "unzip:", False) Then
                     strSyntax = "CMD UNZIP:[Filepath];[Priority]"
+                ElseIf HAS_Embedded_Value(txtCommand.Text, "zip:", False) Then
+                    strSyntax = "CMD ZIP:[Filepath];[Priority]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "decrypt:", False) Then
                     strSyntax = "CMD DECRYPT:[Filepath];[Priority]"
                 ElseIf HAS_Embedded_Value(txtCommand.Text, "encrypt:", False) Then
