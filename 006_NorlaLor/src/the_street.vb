@@ -262,7 +262,7 @@ Public Class the_street
     ''' </summary>
     Private Sub btnPurchase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPurchase.Click
         If strSelected_Item <> "" Then
-            ' For a notebook whose rating differs from the current one, Verification2 records the
+            ' For a notebook of any rating, Verification2 records the
             ' sale and leaves through Exit Function with the default False, so this block does not
             ' add the notebook a second time.
             If Purchase_Verification1() = True Then
@@ -822,15 +822,15 @@ Public Class the_street
         Dim strNames As String
         Dim i, j As Short
         If User_PC(idxUser_PC).strNotebook_Model = "Hybrid Fusion NS8" Then User_Data(idxUser_Data).blnArmstrong_Active = False
-        For i = 0 To 2
-            For j = 0 To 2
+        For i = 0 To 3
+            For j = 0 To 3
                 Computer_Dealers(i, j).Item_Name = ""
                 Computer_Dealers(i, j).Item_Pic = 0
                 Computer_Dealers(i, j).Item_Index = 0
             Next
         Next
-        For i = 0 To 2
-            For j = 0 To 2
+        For i = 0 To 4
+            For j = 0 To 3
                 Hardware_Dealers(i, j).Item_Name = ""
                 Hardware_Dealers(i, j).Item_Pic = 0
                 Hardware_Dealers(i, j).Item_Index = 0
@@ -1022,6 +1022,7 @@ Public Class the_street
         Dim HW_Index As Integer = idxUser_Hardware 'Save original Index position
         Dim BlackBoxLevel As Integer
         Dim ChromeBoxLevel As Integer
+        Dim intOld_Notebook_Space As Integer
         If strShop_Mode = "hardware" Or strShop_Mode = "computers" Then
             ' One pass over the owned hardware records the highest black box and chrome box level
             ' found (0 = none owned). It also rejects an item the player already owns under the
@@ -1042,6 +1043,7 @@ Public Class the_street
                     ElseIf User_Hardware(idxUser_Hardware).strName = "Chrome Box III" Then
                         ChromeBoxLevel = 3
                     End If
+                    If User_Hardware(idxUser_Hardware).strName = User_PC(idxUser_PC).strNotebook_Model Then intOld_Notebook_Space = User_Hardware(idxUser_Hardware).intRequired_Space
                     If User_Hardware(idxUser_Hardware).strName = strSelected_Item Then
                         lblHint.Text = "You already own a " & strSelected_Item
                         idxUser_Hardware = HW_Index
@@ -1051,7 +1053,13 @@ Public Class the_street
             End If
         End If
         'Verify if players dufflebag has sufficient room
-        If Data_Hardware(idxData_Hardware).blnISPBox = False Then
+        If strShop_Mode = "computers" Then
+            ' The old notebook leaves the bag when the new one comes in.
+            If User_Data(idxUser_Data).intDuffleBagSpace < CShort(Kernel.Retrieve_Dufflebag_Room - intOld_Notebook_Space + Data_Computers(idxData_Computers).intSize) Then
+                lblHint.Text = "You have insufficient room in your dufflebag for a " & strSelected_Item & "."
+                Exit Function
+            End If
+        ElseIf Data_Hardware(idxData_Hardware).blnISPBox = False Then
             If User_Data(idxUser_Data).intDuffleBagSpace < CShort(Kernel.Retrieve_Dufflebag_Room + Data_Hardware(idxData_Hardware).intRequired_Space) Then
                 lblHint.Text = "You have insufficient room in your dufflebag for a " & strSelected_Item & "."
                 Exit Function
@@ -1175,7 +1183,7 @@ Public Class the_street
                     ' and deduction for this notebook.
                     Exit Function
                 End If
-            ElseIf User_PC(idxUser_PC).intBenchmark < Data_Computers(idxData_Computers).intRating Then
+            ElseIf User_PC(idxUser_PC).intBenchmark <= Data_Computers(idxData_Computers).intRating Then
                 Remove_Old_Notebook()
                 With User_PC(idxUser_PC)
                     .strNotebook_Model = Data_Computers(idxData_Computers).strName

@@ -161,6 +161,8 @@ Public Class StreetTests
                      Assert.True(frmStreet.Panel_View_Items.Visible)
                      Raise(frmStreet.picItem1, "Click")
                      Dim strComputer As String = Data_Computers(idxData_Computers).strName
+                     ' A notebook as good as the one owned is bought as well.
+                     User_PC(idxUser_PC).intBenchmark = Data_Computers(idxData_Computers).intRating
                      Raise(Find(frmStreet, "btnPurchase"), "Click")
                      If strComputer <> strNotebook Then
                          Assert.Equal(strComputer, User_PC(idxUser_PC).strNotebook_Model)
