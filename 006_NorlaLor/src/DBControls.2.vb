@@ -22,8 +22,8 @@ Partial Module DBControls
 
             'STORE INFORMATION IN DATA STRUCTURES
             Try
-                ' The logical count rises before any write so the Catch can undo it with one
-                ' decrement. The actual count grows only while it is below the table length from
+                ' The logical count rises before any write, and the delete in the Catch lowers it
+                ' again. The actual count grows only while it is below the table length from
                 ' GetLength(0), so it never passes that length.
                 intUser_PC_Records = intUser_PC_Records + 1
                 If intUser_PC_Actual_Records < User_PC.GetLength(0) Then
@@ -47,9 +47,7 @@ Partial Module DBControls
                 End With
 
             Catch
-                ' Undo runs in this order: the count first, then the slot is handed to
-                ' Delete.db_User_PC.
-                intUser_PC_Records = intUser_PC_Records - 1
+                ' The slot is handed to Delete.db_User_PC, which lowers the count.
                 Delete.db_User_PC(idxUser_PC)
                 Return False
             End Try
@@ -108,7 +106,6 @@ Partial Module DBControls
                 If strToFrom.ToLower = "deposit" Then User_Data(idxUser_Data).intBalance += intAmount
 
             Catch
-                intUser_Finance_Records = intUser_Finance_Records - 1
                 Delete.db_User_Finance(idxUser_Finance)
                 Return False
             End Try
@@ -188,7 +185,6 @@ Not_Enough_Funds:
                 User_Virus(idxUser_Virus).intUpgradeCost = intUpgradeCost
 
             Catch
-                intUser_Virus_Records = intUser_Virus_Records - 1
                 Delete.db_User_Virus(idxUser_Virus)
                 Return False
             End Try
@@ -231,7 +227,6 @@ Not_Enough_Funds:
                 User_Hardware(idxUser_Hardware).intRequired_Space = intRequired_Space
             Catch
 
-                intUser_Hardware_Records = intUser_Hardware_Records - 1
                 Delete.db_User_Hardware(idxUser_Hardware)
                 Return False
             End Try
@@ -330,7 +325,6 @@ Not_Enough_Funds:
                 End With
 
             Catch
-                intUser_Companies_Records = intUser_Companies_Records - 1
                 Delete.db_User_Companies(idxUser_Companies)
                 Return False
             End Try
@@ -368,7 +362,6 @@ Not_Enough_Funds:
                 User_QUE(idxUser_QUE).strOpt_Value2 = strOpt_Value2
                 User_QUE(idxUser_QUE).strOpt_Value3 = strOpt_Value3
             Catch
-                intUser_QUE_Records = intUser_QUE_Records - 1
                 Delete.db_User_QUE(idxUser_QUE)
                 Return False
             End Try

@@ -145,8 +145,7 @@ Cont1:      Try
                     Sort.db_User_File_Archive()
                 End If
             Catch
-                ' Undoes the count increment and removes whatever record the cursor is on.
-                intUser_File_Archive_Records -= 1
+                ' The delete undoes the count increment and removes whatever record the cursor is on.
                 Delete.db_User_File_Archive(idxUser_File_Archive, True, True)
                 Return False
             End Try

@@ -126,9 +126,8 @@ Partial Module DBControls
                 End With
 
             Catch
-                ' Rollback: the counter is decremented and the half-written row is deleted, so a
+                ' Rollback: the half-written row is deleted, which lowers the counter, so a
                 ' failed add returns False.
-                GD.intUser_Missions_Records = CShort(GD.intUser_Missions_Records - 1)
                 GD.Delete.db_User_Missions(GD.idxUser_Missions)
                 Exit Function
             End Try
@@ -182,9 +181,8 @@ Partial Module DBControls
                 End With
 
             Catch
-                ' Rollback: the counter is decremented and the partial row is deleted, so a failed
-                ' add returns False.
-                GD.intUser_News_Records = CShort(GD.intUser_News_Records - 1)
+                ' Rollback: the partial row is deleted, which lowers the counter, so a failed add
+                ' returns False.
                 GD.Delete.db_User_News(GD.idxUser_News)
                 Exit Function
             End Try
