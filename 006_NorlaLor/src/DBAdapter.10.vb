@@ -5,9 +5,7 @@ Partial Public Module DBAdapter
             ' Opening the writer this way creates the file or overwrites an existing one, so this
             ' call replaces any saved virus data with a header-only file.
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_Virus_FileName)
-            ' Appends to the shared header field rather than assigning it, so the written row
-            ' includes whatever the field held before this call.
-            strUser_Virus_Field_Headers += Inflate.Inflate("Name", 20, False, " "c)
+            strUser_Virus_Field_Headers = Inflate.Inflate("Name", 20, False, " "c)
             strUser_Virus_Field_Headers += Inflate.Inflate("Description", 70, False, " "c)
             strUser_Virus_Field_Headers += Inflate.Inflate("Purpose", 20, False, " "c)
             strUser_Virus_Field_Headers += Inflate.Inflate("Class", 10, False, " "c)
@@ -45,7 +43,7 @@ Partial Public Module DBAdapter
         Public Sub db_User_Hardware()
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_Hardware_FileName)
             ' The hardware row is 30 wide for Name plus five columns of 5, which makes 55.
-            strUser_Hardware_Field_Headers += Inflate.Inflate("Name", 30, False, " "c)
+            strUser_Hardware_Field_Headers = Inflate.Inflate("Name", 30, False, " "c)
             strUser_Hardware_Field_Headers += Inflate.Inflate("ISBox", 5, False, " "c)
             strUser_Hardware_Field_Headers += Inflate.Inflate("Ammo", 5, False, " "c)
             strUser_Hardware_Field_Headers += Inflate.Inflate("ROF", 5, False, " "c)
@@ -58,7 +56,7 @@ Partial Public Module DBAdapter
         End Sub
         Public Sub db_User_Companies()
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_Companies_FileName)
-            strUser_Companies_Field_Headers += Inflate.Inflate("Company Name", 30, False, " "c)
+            strUser_Companies_Field_Headers = Inflate.Inflate("Company Name", 30, False, " "c)
             strUser_Companies_Field_Headers += Inflate.Inflate("Sector", 20, False, " "c)
             strUser_Companies_Field_Headers += Inflate.Inflate("Agent1", 20, False, " "c)
             strUser_Companies_Field_Headers += Inflate.Inflate("Agent2", 20, False, " "c)
@@ -83,7 +81,7 @@ Partial Public Module DBAdapter
         Public Sub db_User_QUE()
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_QUE_FileName)
             ' The QUE widths are 3+20+20+20, which sum to 63.
-            strUser_QUE_Field_Headers += Inflate.Inflate("strID", 3, False, " "c)
+            strUser_QUE_Field_Headers = Inflate.Inflate("strID", 3, False, " "c)
             strUser_QUE_Field_Headers += Inflate.Inflate("strTime_Date", 20, False, " "c)
             strUser_QUE_Field_Headers += Inflate.Inflate("strOpt_Value1", 20, False, " "c)
             strUser_QUE_Field_Headers += Inflate.Inflate("strOpt_Value2", 20, False, " "c)
@@ -94,7 +92,7 @@ Partial Public Module DBAdapter
         End Sub
         Public Sub db_User_File_Archive()
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_File_Archive_FileName)
-            strUser_File_Archive_Field_Headers += Inflate.Inflate("strFile_Name", 30, False, " "c)
+            strUser_File_Archive_Field_Headers = Inflate.Inflate("strFile_Name", 30, False, " "c)
             strUser_File_Archive_Field_Headers += Inflate.Inflate("strFile_Directory", 50, False, " "c)
             strUser_File_Archive_Field_Headers += Inflate.Inflate("Type", 5, False, " "c)
             strUser_File_Archive_Field_Headers += Inflate.Inflate("Date", 10, False, " "c)
@@ -116,7 +114,7 @@ Partial Public Module DBAdapter
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_Servers_FileName)
             ' A dotted IPv4 address is at most 15 characters, so a width of 16 always leaves at
             ' least one separating space.
-            strUser_Servers_Field_Headers += Inflate.Inflate("WANIP_Address", 16, False, " "c)
+            strUser_Servers_Field_Headers = Inflate.Inflate("WANIP_Address", 16, False, " "c)
             strUser_Servers_Field_Headers += Inflate.Inflate("LANIP_Address", 16, False, " "c)
             strUser_Servers_Field_Headers += Inflate.Inflate("strName", 30, False, " "c)
             strUser_Servers_Field_Headers += Inflate.Inflate("Bench", 5, False, " "c)
@@ -140,7 +138,7 @@ Partial Public Module DBAdapter
         End Sub
         Public Sub db_User_Missions()
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_Missions_FileName)
-            strUser_Missions_Field_Headers += Inflate.Inflate("GM", 2, False, " "c)
+            strUser_Missions_Field_Headers = Inflate.Inflate("GM", 2, False, " "c)
             strUser_Missions_Field_Headers += Inflate.Inflate("TM", 2, False, " "c)
             strUser_Missions_Field_Headers += Inflate.Inflate("Funding Company", 30, False, " "c)
             strUser_Missions_Field_Headers += Inflate.Inflate("Agent Contact", 20, False, " "c)
@@ -165,7 +163,7 @@ Partial Public Module DBAdapter
             Dim wrtDB As New System.IO.StreamWriter(strDatabase_DIR & strUser_News_FileName)
             ' Unlike the other headers, the news names have no fixed widths. Each one is followed
             ' by three spaces, and the last ends the row unpadded.
-            strUser_News_Field_Headers += "Topic" & "   "
+            strUser_News_Field_Headers = "Topic" & "   "
             strUser_News_Field_Headers += "Date" & "   "
             strUser_News_Field_Headers += "Newspaper" & "   "
             strUser_News_Field_Headers += ">> Content"
