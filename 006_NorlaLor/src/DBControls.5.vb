@@ -569,7 +569,7 @@ Partial Module DBControls
 
             If Mode = "last" Then
 
-                GD.idxUser_Data = GD.intUser_Data_Actual_Records
+                GD.idxUser_Data = GD.intUser_Data_Actual_Records - 1
 
                 Do Until blnLastRecordFirstOccurance Or GD.idxUser_Data = -1
 
@@ -718,7 +718,7 @@ Partial Module DBControls
 
             If Mode = "last" Then
 
-                GD.idxUser_PC = GD.intUser_PC_Actual_Records
+                GD.idxUser_PC = GD.intUser_PC_Actual_Records - 1
 
                 Do Until blnLastRecordFirstOccurance Or GD.idxUser_PC = -1
 
@@ -863,7 +863,7 @@ Partial Module DBControls
 
             If Mode = "last" Then
 
-                GD.idxUser_Finance = GD.intUser_Finance_Actual_Records
+                GD.idxUser_Finance = GD.intUser_Finance_Actual_Records - 1
 
                 Do Until blnLastRecordFirstOccurance Or GD.idxUser_Finance = -1
 
@@ -1007,7 +1007,7 @@ Partial Module DBControls
 
             If Mode = "last" Then
 
-                GD.idxUser_Virus = GD.intUser_Virus_Actual_Records
+                GD.idxUser_Virus = GD.intUser_Virus_Actual_Records - 1
 
                 Do Until blnLastRecordFirstOccurance Or GD.idxUser_Virus = -1
 

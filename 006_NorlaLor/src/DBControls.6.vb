@@ -81,7 +81,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_Hardware = intUser_Hardware_Actual_Records
+                idxUser_Hardware = intUser_Hardware_Actual_Records - 1
                 Do Until found Or idxUser_Hardware = -1
                     If User_Hardware(idxUser_Hardware).blnActive_Record And Confirm_User_Owns_Record("User_Hardware", Owner_Dependant) Then
                         found = True
@@ -156,7 +156,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_Companies = intUser_Companies_Actual_Records
+                idxUser_Companies = intUser_Companies_Actual_Records - 1
                 Do Until found Or idxUser_Companies = -1
                     If User_Companies(idxUser_Companies).blnActive_Record And Confirm_User_Owns_Record("User_Companies", Owner_Dependant) Then
                         found = True
@@ -244,7 +244,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_QUE = intUser_QUE_Actual_Records
+                idxUser_QUE = intUser_QUE_Actual_Records - 1
                 Do Until found Or idxUser_QUE = -1
                     If User_QUE(idxUser_QUE).blnActive_Record And Confirm_User_Owns_Record("User_QUE", Owner_Dependant) Then
                         found = True
@@ -337,7 +337,7 @@ Partial Module DBControls
                     Return False
                 End If
             ElseIf Mode = "last" Then
-                idxUser_File_Archive = intUser_File_Archive_Actual_Records
+                idxUser_File_Archive = intUser_File_Archive_Actual_Records - 1
                 Do Until found Or idxUser_File_Archive = -1
                     If User_File_Archive(idxUser_File_Archive).blnActive_Record And Confirm_User_Owns_Record("User_File_Archive", Owner_Dependant) Then
                         found = True
@@ -431,7 +431,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_Servers = intUser_Servers_Actual_Records
+                idxUser_Servers = intUser_Servers_Actual_Records - 1
                 Do Until found Or idxUser_Servers = -1
                     If User_Servers(idxUser_Servers).blnActive_Record And Confirm_User_Owns_Record("User_Servers", Owner_Dependant) Then
                         found = True
@@ -522,7 +522,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_Missions = intUser_Missions_Actual_Records
+                idxUser_Missions = intUser_Missions_Actual_Records - 1
                 Do Until found Or idxUser_Missions = -1
                     If User_Missions(idxUser_Missions).blnActive_Record And Confirm_User_Owns_Record("User_Missions", Owner_Dependant) Then
                         found = True
@@ -615,7 +615,7 @@ Partial Module DBControls
             End If
             'Get Last Record
             If Mode = "last" Then
-                idxUser_News = intUser_News_Actual_Records
+                idxUser_News = intUser_News_Actual_Records - 1
                 Do Until found Or idxUser_News = -1
                     If User_News(idxUser_News).blnActive_Record And Confirm_User_Owns_Record("User_News", Owner_Dependant) Then
                         found = True

@@ -88,7 +88,7 @@ Partial Module DBControls
 
             'NAVIGATES THROUGH AND SEARCHES FOR LAST ACTIVE RECORD
             If Mode = "last" Then
-                idxData_File_Presets = intData_File_Presets_Actual_Records
+                idxData_File_Presets = intData_File_Presets_Actual_Records - 1
                 While Not (blnLast_Found Or idxData_File_Presets = -1)
                     If Data_File_Presets(idxData_File_Presets).blnActive_Record = True Then
                         blnLast_Found = True
@@ -195,7 +195,7 @@ Partial Module DBControls
 
             'NAVIGATES THROUGH AND SEARCHES FOR LAST ACTIVE RECORD
             If Mode = "last" Then
-                idxData_MCFiles = intData_MCFiles_Actual_Records
+                idxData_MCFiles = intData_MCFiles_Actual_Records - 1
                 While Not (blnLast_Found Or idxData_MCFiles = -1)
                     If Data_MCFiles(idxData_MCFiles).blnActive_Record = True Then
                         blnLast_Found = True
@@ -299,7 +299,7 @@ Partial Module DBControls
 
             'NAVIGATES THROUGH AND SEARCHES FOR LAST ACTIVE RECORD
             If Mode = "last" Then
-                idxData_Virus = intData_Virus_Actual_Records
+                idxData_Virus = intData_Virus_Actual_Records - 1
                 While Not (blnLast_Found Or idxData_Virus = -1)
                     If Data_Virus(idxData_Virus).blnActive_Record = True Then
                         blnLast_Found = True
@@ -406,7 +406,7 @@ Partial Module DBControls
 
             'NAVIGATES THROUGH AND SEARCHES FOR LAST ACTIVE RECORD
             If Mode = "last" Then
-                idxData_Help = intData_Help_Actual_Records
+                idxData_Help = intData_Help_Actual_Records - 1
                 While Not (blnLast_Found Or idxData_Help = -1)
                     If Data_Help(idxData_Help).blnActive_Record = True Then
                         blnLast_Found = True
