@@ -265,7 +265,13 @@ Partial Module DBControls
             'First, let's begin the search by taking a stab at the center of the array. Even if the array only contains 2-5 records, perseverance pays off.
             GD.idxUser_Servers = GD.intUser_Servers_Records * 0.5
 
-            If strSearch_Key = "" Then Exit Function
+            If strSearch_Key = "" Then
+                'Restore the index to the caller's point of origin if requested.
+                If blnBackup_Index = True Then
+                    GD.idxUser_Servers = idx
+                End If
+                Exit Function
+            End If
 
             Try
 
