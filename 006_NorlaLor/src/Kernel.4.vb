@@ -376,9 +376,6 @@ Partial Module Kernel
                     ' box take no room.
                     intDufflebag_Room += User_Hardware(idxUser_Hardware).intRequired_Space
 
-                Else
-                    Dim stophere As String = User_Hardware(idxUser_Hardware).strName
-
                 End If
 
             Loop Until Not Nav.db_User_Hardware("next", True)
