@@ -1256,14 +1256,14 @@ Module Form_Operator
             Loop While Nav.db_Data_Missions("next") = True
         End If
         Prompt.Advance("Generating Dynamic Missions")
-        Dim londec As Short
+        Dim idxMission As Short
         ' One mission is generated for each step from 0 to the bound, which is evaluated once. A
         ' failure steps the counter back so that step repeats, and the loop ends only after that
         ' many successes. Example: 10 companies per user record gives 10 * 1.5 + 1 = 16, so 17
         ' missions. With no user data records the division gives Infinity and CShort throws an
         ' OverflowException.
-        For londec = 0 To CShort((intUser_Companies_Records / intUser_Data_Records) * 1.5 + 1)
-            If Generate_Dynamic_Missions("", "") = False Then londec = londec - 1
+        For idxMission = 0 To CShort((intUser_Companies_Records / intUser_Data_Records) * 1.5 + 1)
+            If Generate_Dynamic_Missions("", "") = False Then idxMission = idxMission - 1
         Next
         Prompt.Advance("Preparing for Logoff ...")
         ' The desktop is unlocked before Shutdown closes it.
