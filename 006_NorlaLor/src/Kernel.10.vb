@@ -280,7 +280,7 @@ Partial Module Kernel
             Dim t As Short = CShort(Len(strFile_Path))
             Dim blnContinue_Parent, blnBreak_Out, blnFound_Task As Boolean
             Dim strFile_Name As String
-            Dim _set As Short
+            Dim intStep As Short
 
             ' The name is the text after the last backslash, up to 40 characters. A path with no
             ' backslash does nothing: no task, no requeue, and the countdown ends.
@@ -308,13 +308,13 @@ Partial Module Kernel
                 If intRemaining_Ticks > 0 Then
                     ' Step = CPU% / 100 * benchmark / 20. For example 50% and benchmark 200 give 5
                     ' ticks per event. It is never below 1, so the countdown always moves.
-                    _set = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
-                    If _set <= 0 Then _set = 1%
-                    intRemaining_Ticks -= _set
+                    intStep = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
+                    If intStep <= 0 Then intStep = 1%
+                    intRemaining_Ticks -= intStep
                     ' ETA is the ticks left divided by the step: 95 left at 5 per event gives 19.
                     ' Ticks can drop below zero, for example 3 - 5 = -2. The next event then sees
                     ' a value at or below zero and finishes.
-                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / _set)
+                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / intStep)
                     Add.db_User_QUE(CStr(QUE_ID.Private_Encrypt_Count_Down), FutureTime(1, 0, 0, False, False), CStr(intRemaining_Ticks), strFile_Path, "")
                 Else
                     End_Proccess("decrypt " & strFile_Name, -1)
@@ -341,7 +341,7 @@ Partial Module Kernel
             Dim blnContinue_Parent, blnBreak_Out, blnFound_Task As Boolean
             Dim intCurrent_Encryption As Integer
             Dim strFile_Name As String
-            Dim _set As Short
+            Dim intStep As Short
             Do Until t = 0 Or blnBreak_Out
                 If Mid(strFile_Path, t, 1) = "\" Then
                     strFile_Name = Mid(strFile_Path, t + 1, 40)
@@ -363,10 +363,10 @@ Partial Module Kernel
                 End If
 
                 If intRemaining_Ticks > 0 Then
-                    _set = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
-                    If _set <= 0 Then _set = 1%
-                    intRemaining_Ticks -= _set
-                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / _set)
+                    intStep = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
+                    If intStep <= 0 Then intStep = 1%
+                    intRemaining_Ticks -= intStep
+                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / intStep)
                     Add.db_User_QUE(CStr(QUE_ID.Public_Encrypt_Count_Down), FutureTime(1, 0, 0, False, False), CStr(intRemaining_Ticks), strFile_Path, "")
                 Else
                     End_Proccess("subcrypt " & strFile_Name, -1)
@@ -395,7 +395,7 @@ Partial Module Kernel
             Dim blnBreak_Out, blnFound_Task, blnContinue_Parent As Boolean
             Dim intCurrent_Compression As Integer
             Dim strFile_Name As String
-            Dim _set As Short
+            Dim intStep As Short
             Do Until t = 0 Or blnBreak_Out
                 If Mid(strFile_Path, t, 1) = "\" Then
                     strFile_Name = Mid(strFile_Path, t + 1, 40)
@@ -417,10 +417,10 @@ Partial Module Kernel
                 End If
 
                 If intRemaining_Ticks > 0 Then
-                    _set = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
-                    If _set <= 0 Then _set = 1%
-                    intRemaining_Ticks -= _set
-                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / _set)
+                    intStep = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
+                    If intStep <= 0 Then intStep = 1%
+                    intRemaining_Ticks -= intStep
+                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / intStep)
                     Add.db_User_QUE(CStr(QUE_ID.Compress_Count_Down), FutureTime(1, 0, 0, False, False), CStr(intRemaining_Ticks), strFile_Path, "")
                 Else
                     End_Proccess("compress " & strFile_Name, -1)
@@ -445,7 +445,7 @@ Partial Module Kernel
             Dim t As Short = CShort(Len(strFile_Path))
             Dim blnBreak_Out, blnFound_Task, blnContinue_Parent As Boolean
             Dim strFile_Name As String
-            Dim _set As Short
+            Dim intStep As Short
 
             Do Until t = 0 Or blnBreak_Out
                 If Mid(strFile_Path, t, 1) = "\" Then
@@ -467,10 +467,10 @@ Partial Module Kernel
                     Start_Proccess("decomp " & strFile_Name, 3%, CStr(intRemaining_Ticks), strFile_Path, True)
                 End If
                 If intRemaining_Ticks > 0 Then
-                    _set = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
-                    If _set <= 0 Then _set = 1%
-                    intRemaining_Ticks -= _set
-                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / _set)
+                    intStep = CShort(Task_Manager(idxTask_Manager).intCPU_Usage / 100 * User_PC(idxUser_PC).intBenchmark / 20)
+                    If intStep <= 0 Then intStep = 1%
+                    intRemaining_Ticks -= intStep
+                    Task_Manager(idxTask_Manager).intETA_In_Minutes = CShort(intRemaining_Ticks / intStep)
                     Add.db_User_QUE(CStr(QUE_ID.Decompress_Count_Down), FutureTime(1, 0, 0, False, False), CStr(intRemaining_Ticks), strFile_Path, "")
                 Else
                     End_Proccess("decomp " & strFile_Name, -1)
