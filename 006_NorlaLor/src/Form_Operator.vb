@@ -408,10 +408,10 @@ Module Form_Operator
         Dim intCMDLOG_Length As Short = 63
         Dim chrLine_Character_Replacement As Char
         Dim strTime As String
-        ' The wrapping loop below prints strIncoming_Temp, which is set again from strIncoming
+        ' The wrapping loop below prints strIncoming_Temp, which is set from strIncoming
         ' after identifier removal and lower-casing. Those two steps therefore affect the empty
         ' check, the keyword tests and the text that gets wrapped.
-        Dim strIncoming_Temp As String = strIncoming
+        Dim strIncoming_Temp As String
 
         strTime = ""
         strIncoming = Remove_GAME_Identifiers(strIncoming)
