@@ -74,7 +74,6 @@ Public Class Jukebox
         e.Cancel = True
     End Sub
     Public Sub Load_Track(ByVal Mode As String)
-        Dim idxTrack_Progress As Integer
         DurationMinutes = 0
         DurationSeconds = 0
         Tracker.Enabled = False
@@ -124,20 +123,7 @@ Public Class Jukebox
         Media_Player_Remote(Playlist.SelectedItem)
         lblSong_Title.Text = strSong_Names(idxPlaylist)
         intTrackLength = intSong_Length(idxPlaylist)
-        ' Counts whole minutes, up to 9 at most. The minutes and seconds are then taken straight
-        ' from the length below, so 200 s gives 3:20 and 180 s gives 3:00.
-        While idxTrack_Progress <> intTrackLength
-            If idxTrack_Progress = 60 Then DurationMinutes += 1
-            If idxTrack_Progress = 120 Then DurationMinutes += 1
-            If idxTrack_Progress = 180 Then DurationMinutes += 1
-            If idxTrack_Progress = 240 Then DurationMinutes += 1
-            If idxTrack_Progress = 300 Then DurationMinutes += 1
-            If idxTrack_Progress = 360 Then DurationMinutes += 1
-            If idxTrack_Progress = 420 Then DurationMinutes += 1
-            If idxTrack_Progress = 480 Then DurationMinutes += 1
-            If idxTrack_Progress = 540 Then DurationMinutes += 1
-            idxTrack_Progress += 1
-        End While
+        ' The length splits into minutes and seconds, so 200 s gives 3:20 and 180 s gives 3:00.
         DurationMinutes = intTrackLength \ 60
         DurationSeconds = intTrackLength Mod 60
         Tracker.Enabled = True
