@@ -198,21 +198,16 @@ Partial Module Kernel
                             Exit Sub
                         End If
                         'Test for the match
-                        If intIP_Start(0) < intCurrent_IP(0) And intCurrent_IP(0) < intIP_End(0) Then
+                        If IP_Value(intIP_Start) <= IP_Value(intCurrent_IP) And IP_Value(intCurrent_IP) <= IP_Value(intIP_End) Then
                             intLast_Index += 1
                             strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                        ElseIf intIP_Start(0) = intCurrent_IP(0) Or intCurrent_IP(0) = intIP_End(0) Then
-                            If IP_Value(intIP_Start) <= IP_Value(intCurrent_IP) And IP_Value(intCurrent_IP) <= IP_Value(intIP_End) Then
-                                intLast_Index += 1
-                                strIP(intLast_Index - 1) = User_Servers(idxUser_Servers).strWANIP_Address
-                            End If
                         End If
                     Loop Until intLast_Index = 50 OrElse Nav.db_User_Servers("next", True) = False
                 End If
 
                 Do Until intLast_Value = intLast_Index
                     strError = Parse_IP_Address(strIP(intLast_Value), intCurrent_IP(0), intCurrent_IP(1), intCurrent_IP(2), intCurrent_IP(3))
-                    intIP_Value(intLast_Value) = CLng(intCurrent_IP(0) & "000000000") + CLng(intCurrent_IP(1) & "000000") + CLng(intCurrent_IP(2) & "000") + intCurrent_IP(3)
+                    intIP_Value(intLast_Value) = IP_Value(intCurrent_IP)
                     intLast_Value += 1
                 Loop
 
