@@ -151,10 +151,13 @@ Public Class email
 
     ''' <summary>
     ''' Files the reply in the player's mailbox on the Solid Software server, a mail file named by
-    ''' its subject, where the subscription poll reads it (Kernel.10.vb, Subscription).
+    ''' its subject, where the subscription poll reads it (Kernel.10.vb, Subscription). The poll
+    ''' starts at the server archive's start marker, so the archive is made first when no
+    ''' connection or mission has made it yet (no expiry or intrusion detection is queued).
     ''' </summary>
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
         Dim strReply As String = Multiline_Converter(txtMessage.Text, True, False)
+        Generate_Server_File_Archive(Constant_Configurations.strSS_WAN_IP, "PastTime", "")
         GD.Add.db_User_File_Archive(Constant_Configurations.strSS_WAN_IP, "Re: " & Mid(strMessage_Name, 4), User_Data(idxUser_Data).strName & "@daemon.net", strEmail_File_Extension, Len(strReply), 0, 0, "Get Local Date", False, strReply, True, True, True)
         Download_Folder_Messages()
     End Sub
