@@ -1525,7 +1525,7 @@ Public Module Tools
     ''' Short and so at most 32767, sets the upper end of the range. The search gives up after
     ''' 30 probes.
     ''' </summary>
-    Public Function Quick_Search(ByRef Data_Array As Array, ByVal Key As String, ByVal Total_Records As Short, Optional ByVal Index As Short = -1) As Boolean
+    Public Function Quick_Search(ByRef Data_Array As Array, ByVal Key As String, ByVal Total_Records As Short, Optional ByRef Index As Short = -1) As Boolean
 
         'Description: searches through a list of data_arrays up to 1 million items to find one of them
         'we assume that the array given by the user is indeed sorted, if it isn't the public version of the

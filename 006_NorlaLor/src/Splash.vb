@@ -373,7 +373,9 @@ Public Class Splash
 
       strNew_Update_Version = objFileIN.ReadLine
       strNew_Update_Description = objFileIN.ReadLine
-      strNew_Update_Filename = objFileIN.ReadLine
+      ' Only the file name is kept, so the download stays in the update folder ('/' also
+      ' separates on Windows, and is the one separator Mono knows).
+      strNew_Update_Filename = Path.GetFileName(objFileIN.ReadLine.Replace("\", "/"))
       strNew_Update_FileName_Internet = objFileIN.ReadLine
 
       objFileIN.Close()

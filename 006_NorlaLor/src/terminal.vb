@@ -416,6 +416,8 @@ Partial Public Class terminal
             Case "open"
                 CMD_IS_Truncated_Navigation()
                 CMD_Open_Doc()
+            Case "close"
+                CMD_Close_Doc(btnSave, EventArgs.Empty)
             Case "connect"
                 CMD_Connect()
             Case "reconnect"

@@ -134,6 +134,32 @@ Public Class TerminalTests
     End Sub
 
     <Fact>
+    Public Sub Open_Edits_A_File_And_Close_Saves_It()
+        Game.Run(Sub()
+                     Dim frmTerminal As terminal = Open_Terminal()
+                     Dim strPath As String = "c:\documents\user\readme.txt"
+                     Assert.True(Search.db_User_File_Archive(strPath, "users", False))
+                     Dim strData As String = User_File_Archive(idxUser_File_Archive).strFile_Data
+                     Try
+                         Enter(frmTerminal, "open:" & strPath)
+                         Assert.True(frmTerminal.pnlEditor.Visible)
+                         Assert.Contains("Welcome to your new notebook.", frmTerminal.txtEditor.Text)
+                         frmTerminal.txtEditor.Text = "Edited in the terminal."
+                         ' While the editor is open only close: gets through, and it saves.
+                         Enter(frmTerminal, "help:")
+                         Assert.True(frmTerminal.pnlEditor.Visible)
+                         Assert.Contains("File Contents Saved", Enter(frmTerminal, "close:"))
+                         Assert.False(frmTerminal.pnlEditor.Visible)
+                         Assert.True(Search.db_User_File_Archive(strPath, "users", False))
+                         Assert.Contains("Edited in the terminal.", User_File_Archive(idxUser_File_Archive).strFile_Data)
+                     Finally
+                         If Search.db_User_File_Archive(strPath, "users", False) Then User_File_Archive(idxUser_File_Archive).strFile_Data = strData
+                         Shut(frmTerminal)
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Whois_Finds_A_Server_By_Name_And_By_Address()
         Game.Run(Sub()
                      Dim frmTerminal As terminal = Open_Terminal()

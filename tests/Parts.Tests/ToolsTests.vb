@@ -29,7 +29,9 @@ Public Class ToolsTests
         Dim Names As Array = New String() {"zeta", "alpha", "mike", "alpha"}
         Sort_Strings(Names)
         Assert.Equal(New String() {"alpha", "mike", "zeta", ""}, Names)
-        Assert.True(Quick_Search(Names, "mike", 3))
+        Dim Index As Short
+        Assert.True(Quick_Search(Names, "mike", 3, Index))
+        Assert.Equal(1S, Index)
     End Sub
 
     <Fact>
