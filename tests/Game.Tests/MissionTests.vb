@@ -96,10 +96,10 @@ Public Class MissionTests
                      Assert.True(Search.db_Data_Missions("The Real Deal", False, True))
                      Assert.False(Generate_Static_Mission("", idxData_Missions))
 
-                     ' A freelance mission between two companies, drawn until a draw succeeds.
+                     ' A freelance mission between two companies, drawn until a draw succeeds (about one in ten does).
                      Dim Before As HashSet(Of String) = New HashSet(Of String)(User_Missions.Where(Function(m) m.blnActive_Record).Select(Function(m) m.strMission_Title))
                      Dim blnMade As Boolean
-                     For intTry As Integer = 1 To 100
+                     For intTry As Integer = 1 To 1000
                          blnMade = Generate_Dynamic_Missions("", "")
                          If blnMade Then Exit For
                      Next
